@@ -259,7 +259,7 @@ Friend Class CFreeForm
 
         ClearCopyCutImage()
         ndS = ndAnchor.DnodeSchema
-        ndCopy = CType(ndCP.Clone, clsNodeD)
+        ndCopy = ndCP.CloneTreeD
         ndParent = CType(ndAnchor.Parent, clsNodeD)
         Dim idx As Integer = ndParent.Nodes.IndexOf(ndAnchor) + 1
         ' The clone goes in right after the anchor. A cut source is removed only afterwards, so
@@ -302,7 +302,7 @@ Friend Class CFreeForm
         ndSelect = CType(tvD.SelectedNode, clsNodeD)
         ndParent = CType(ndSelect.Parent, clsNodeD)
         i = ndParent.Nodes.IndexOf(ndSelect)
-        ndCopy = CType(ndSelect.Clone, clsNodeD)
+        ndCopy = ndSelect.CloneTreeD
 
         tvD.BeginUpdate()
         If bDown Then
