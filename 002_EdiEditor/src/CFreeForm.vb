@@ -14,6 +14,13 @@ Friend Class CFreeForm
     Private mndCut As clsNodeD
 
     ''' <summary>
+    ''' oEDI gives the envelope of the loops that AddChild and AddSibling build.
+    ''' </summary>
+    Public Sub New(ByVal oEDI As CEdiParam)
+        moEDI = oEDI
+    End Sub
+
+    ''' <summary>
     ''' Root takes only children. A branch takes siblings, and a segment takes siblings unless it is
     ''' a control segment. A DE takes neither, and any other type throws AppIllogicEx.
     ''' </summary>

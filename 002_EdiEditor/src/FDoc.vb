@@ -20,7 +20,7 @@ Public Class FDoc
     Dim moDcpNode As CDelCopyPaste
     ''' <summary>
     ''' When this is not Nothing, every edit command goes to the free form editor instead of the
-    ''' schema-driven classes. Only SetParam sets it.
+    ''' schema-driven classes. SetParam sets it, and Load when a file is opened as free form.
     ''' </summary>
     Dim moFF As CFreeForm ' free form editor
 
@@ -82,6 +82,7 @@ Public Class FDoc
                     ' The schema is reloaded under the free form name and the same file is parsed
                     ' again into the tree.
                     msSmaFile = "FreeForm"
+                    moFF = New CFreeForm(moEdi)
                     ndSRoot = BuildSchemaTree()
                     If ndSRoot Is Nothing Then
                         Exit Sub
@@ -616,7 +617,7 @@ Public Class FDoc
         mbFileDirty = False
         ' The schema name "FreeForm" is what switches the window into free form editing.
         If msSmaFile = "FreeForm" Then
-            moFF = New CFreeForm
+            moFF = New CFreeForm(moEdi)
         Else
             moFF = Nothing
         End If

@@ -788,9 +788,10 @@ Partial Public Class FMain
             SetEditToolbar(False, False, False, False, False, False, False, False, False)
         Else
             bFlag = True
-            ' When a child is active, the per-node edit buttons are not set here; they keep
-            ' whatever SetEditToolbar last received.
-            ActiveMdiChild.Activate()
+            ' When a child is active, the per-node edit buttons are not set here; the child sets
+            ' them through SetEditToolbar. It is asked directly, because under Mono Activate raises
+            ' MdiChildActivate again, which would call back here without end.
+            ActiveChild().UpdateUI(True)
         End If
 
         ' These must come after the SetEditToolbar call above. That call always enables

@@ -1,7 +1,5 @@
 Imports System.Reflection
 
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>
 ''' Runs the program's windows in tests: starts the main window as CMain.main does behind the
 ''' licence check, and answers the modal dialogs an action opens.

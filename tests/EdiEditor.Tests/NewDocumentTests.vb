@@ -1,0 +1,109 @@
+''' <summary>
+''' The main window behind the licence check, File > New, and inserting children into a new claim.
+''' </summary>
+Public Class NewDocumentTests
+
+    <Fact>
+    Public Sub MainWindowShowsMenusClockAndAbout()
+        Dim fMain As FMain = Ui.StartMain()
+        Try
+            Assert.Equal({"&File", "&Edit", "&View", "&Tools", "&Windows", "&Help"}, fMain.MenuStrip.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+            Assert.True(fMain.ToolStrip.Visible AndAlso fMain.sb.Visible)
+            Assert.False(fMain.tbbFileSave.Enabled)
+            fMain.tmr.Interval = 10
+            Dim dtEnd As Date = Now.AddSeconds(5)
+            Do While fMain.sbpTime.Text.Length = 0 AndAlso Now < dtEnd
+                Application.DoEvents()
+            Loop
+            Assert.Equal(Now.ToShortDateString(), fMain.sbpDate.Text)
+            Assert.Equal("8:0", fMain.sbpStatus.Text)
+            Dim sLicense As String = Nothing
+            Dim aSaid As List(Of String) = Ui.Answer(Sub() fMain.mnuHelpAbout.PerformClick(),
+                                                     CType(Sub(f As Form)
+                                                               sLicense = CType(f, FAbout).lblLicense.Text
+                                                               f.Close()
+                                                           End Sub, Action(Of Form)))
+            Assert.Equal(1, aSaid.Count)
+            Assert.Equal("", sLicense)
+        Finally
+            Ui.Close(fMain)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FileNewListsTemplatesAndBuildsAClaimWithTheProfileEnvelope()
+        Dim fMain As FMain = Ui.StartMain()
+        Try
+            Dim aListed As New List(Of String)
+            Ui.Answer(Sub() fMain.mnuFileNew.PerformClick(),
+                      CType(Sub(f As Form)
+                                Dim fSchema As FFileSchema = CType(f, FFileSchema)
+                                aListed.AddRange(fSchema.lvc.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                                fSchema.lvc.Items(1).Selected = True
+                                fSchema.lvc.Items(1).Focused = True
+                                fSchema.cmdOk.PerformClick()
+                            End Sub, Action(Of Form)))
+            Assert.Equal({"FreeForm", "HIPAA-837P"}, aListed)
+            Dim oDoc As FDoc = CType(fMain.MdiChildren.Single, FDoc)
+            Assert.Equal("Document: New   (HIPAA-837P)", oDoc.Text)
+            Assert.Equal("837 Professional Claim", oDoc.tvS.Nodes(0).Text)
+            Dim ndRoot As TreeNode = oDoc.tvD.Nodes(0)
+            Dim sIsa As String = Ui.Segment(Ui.Find(ndRoot, "ISA"))
+            Assert.Equal("ISA*00*          *00*          *" & EdiEditor.My.MySettings.Default.EdiMyAddrQualifier.PadRight(2) & "*" & EdiEditor.My.MySettings.Default.EdiMyAddr.PadRight(15) &
+                         "*ZZ*RECEIVER       *" & Now.ToString("yyMMdd") & "*", sIsa.Substring(0, 77))
+            Assert.EndsWith("*^*00501*000000001*0*T*:", sIsa)
+            Assert.StartsWith("GS*HC*SENDER*RECEIVER*" & Now.ToString("yyMMdd") & "*", Ui.Segment(Ui.Find(ndRoot, "GS")))
+            Assert.Equal("ST*837*1", Ui.Segment(Ui.Find(ndRoot, "ST")))
+            Assert.Equal("BHT******", Ui.Segment(Ui.Find(ndRoot, "BHT")))
+            For Each sPlaceholder As String In {"Submitter and Receiver", "Hierarchical Levels"}
+                Dim nd As clsNodeD = Ui.Find(ndRoot, sPlaceholder)
+                Assert.True(nd.IsNullNode)
+                Assert.Equal("nullsegment", nd.ImageKey)
+            Next
+        Finally
+            Ui.Close(fMain)
+        End Try
+    End Sub
+
+    Private Shared Function Insert(ByVal oDoc As FDoc, ByVal nd As TreeNode, ByVal ParamArray aAnswers() As Object) As List(Of String)
+        oDoc.tvD.SelectedNode = nd
+        Return Ui.Answer(Sub() oDoc.UserOperation(USER_OP.OP_INSERT_CHILD), aAnswers)
+    End Function
+
+    <Fact>
+    Public Sub InsertChildAddsKeyedLoopsAndSegmentsUpToTheirLimits()
+        Dim fMain As FMain = Ui.StartMain()
+        Try
+            Dim oEdi As New CEdiParam
+            Dim sError As String = ""
+            CPartner.Read(oEdi, "HIPAA-837P", sError)
+            Assert.Equal("", sError)
+            Dim oDoc As New FDoc
+            oDoc.SetParam("", "HIPAA-837P", oEdi)
+            oDoc.MdiParent = fMain
+            oDoc.Show()
+            Dim ndRoot As TreeNode = oDoc.tvD.Nodes(0)
+
+            Dim ndHls As clsNodeD = Ui.Find(ndRoot, "Hierarchical Levels")
+            Insert(oDoc, ndHls, Ui.Pick(0))
+            Insert(oDoc, ndHls, Ui.Pick(1), Ui.Pick(1))
+            Assert.Equal({"HL*1* *20*1", "HL*2*1*22*0"}, ndHls.Nodes.Cast(Of TreeNode).Select(Function(n) Ui.Segment(n.FirstNode)))
+            Assert.Equal("NM1*********", Ui.Segment(Ui.Find(ndHls.Nodes(0), "Billing Provider Name").FirstNode))
+
+            Dim ndEls As clsNodeD = Ui.Find(ndRoot, "Submitter and Receiver")
+            Insert(oDoc, ndEls, Ui.Pick(1))
+            Assert.Contains("maximum repeat count:1", Insert(oDoc, ndEls, Ui.Pick(1), DialogResult.OK)(1))
+            Assert.Equal({"Receiver Name (New)"}, ndEls.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+            Assert.Equal("NM1*40********", Ui.Segment(ndEls.Nodes(0).FirstNode))
+
+            Dim ndEss As clsNodeD = Ui.Find(ndHls.Nodes(1), "Claim References")
+            Insert(oDoc, ndEss, Ui.Pick(1))
+            Assert.Contains("maximum repeat count1", Insert(oDoc, ndEss, Ui.Pick(1), DialogResult.OK)(1))
+            Insert(oDoc, ndEss, Ui.Pick(0))
+            Assert.Equal({"REF*EA*", "REF*F8*"}, ndEss.Nodes.Cast(Of TreeNode).Select(Function(n) Ui.Segment(n)))
+        Finally
+            Ui.Close(fMain)
+        End Try
+    End Sub
+
+End Class
