@@ -67,7 +67,9 @@ Friend Class Ui
                         aSaid.Add(If(fi Is Nothing, f.Text, CStr(fi.GetValue(f))))
                         Dim oAnswer As Object = If(aSaid.Count <= aAnswers.Length, aAnswers(aSaid.Count - 1), DialogResult.Cancel)
                         If TypeOf oAnswer Is Action(Of Form) Then
-                            CType(oAnswer, Action(Of Form))(f)
+                            ' Posted, so that a dialog the action opens in turn is answered too.
+                            Dim fDialog As Form = f
+                            f.BeginInvoke(Sub() CType(oAnswer, Action(Of Form))(fDialog))
                         Else
                             f.DialogResult = CType(oAnswer, DialogResult)
                         End If

@@ -1,0 +1,140 @@
+''' <summary>
+''' Opening EDI files into document windows, and the edits, checks and saves made on them.
+''' </summary>
+Public Class OpenFileTests
+
+    Private Shared Function Run(ByVal oDoc As FDoc, ByVal nd As TreeNode, ByVal nOp As USER_OP, ByVal ParamArray aAnswers() As Object) As List(Of String)
+        oDoc.tvD.SelectedNode = nd
+        Return Ui.Answer(Sub() oDoc.UserOperation(nOp), aAnswers)
+    End Function
+
+    Private Shared Function Texts(ByVal nd As TreeNode) As IEnumerable(Of String)
+        Return nd.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text)
+    End Function
+
+    <Fact>
+    Public Sub ClaimIsParsedIntoItsLoopsAndSavedBackUnchanged()
+        Dim sFile As String = Ui.CopyData("claim837.edi")
+        Dim fMain As FMain = Ui.StartMain()
+        Try
+            Dim oDoc As FDoc = Ui.OpenDoc(fMain, sFile, "HIPAA-837P")
+            Dim ndRoot As TreeNode = oDoc.tvD.Nodes(0)
+            Assert.Equal(sFile, ndRoot.Text)
+            Assert.Equal({"Submitter Name", "Receiver Name"}, Texts(Ui.Find(ndRoot, "Submitter and Receiver")))
+            Dim ndHls As clsNodeD = Ui.Find(ndRoot, "Hierarchical Levels")
+            Assert.Equal({"Billing Provider Hierarchical Level", "Subscriber Hierarchical Level",
+                          "Billing Provider Hierarchical Level", "Subscriber Hierarchical Level"}, Texts(ndHls))
+            Assert.Equal("NM1*85*2*SECOND PROVIDER*****XX*1234567890", Ui.Segment(Ui.Find(ndHls.Nodes(2), "Billing Provider Name").FirstNode))
+            Dim ndClaim As clsNodeD = Ui.Find(ndHls.Nodes(1), "Claim Information")
+            Assert.Equal({"CLM", "Claim References", "Service Line", "Service Line"}, Texts(ndClaim))
+            Assert.Equal({"REF*F8*R555588", "REF*EA*MR1234"}, ndClaim.Nodes(1).Nodes.Cast(Of TreeNode).Select(Function(n) Ui.Segment(n)))
+            Assert.Equal("HC:99213", ndClaim.Nodes(2).Nodes(1).Nodes(0).Text)
+
+            Dim sBefore As String = File.ReadAllText(sFile)
+            Run(oDoc, ndRoot, USER_OP.OP_FILE_SAVE)
+            Assert.Equal(sBefore, File.ReadAllText(sFile))
+            Assert.False(File.Exists(sFile & ".zyx"))
+        Finally
+            Ui.Close(fMain)
+        End Try
+    End Sub
+
+    <Theory>
+    <InlineData("BHT*0019*00*0123*20261216*1200*CH~", "XYZ*1", "Segment 5 (XYZ*1) does not fit the schema.", "Transaction Set")>
+    <InlineData("N3*9 HARBOR RD~", "N3*9 HARBOR RD*SUITE 2*ROOM 3", "Segment 26 (N3*9 HARBOR RD*SUITE 2*ROOM 3) has more elements than its schema has DEs.", "Billing Provider Name")>
+    Public Sub SegmentThatDoesNotFitStopsTheParse(ByVal sAfter As String, ByVal sSegment As String, ByVal sError As String, ByVal sParent As String)
+        Dim sFile As String = Ui.CopyData("claim837.edi", sAfter, If(sSegment.StartsWith("N3"), "", sAfter) & sSegment & "~")
+        Dim oDef As New clsReadBinFiles
+        Dim sErr As String = ""
+        oDef.AddBinFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "EdiDef.bin"))
+        oDef.ReadTemplateFile("HIPAA-837P.TXT", sErr)
+        Dim ndSRoot As clsNodeS = clsTreeS.BuildSchemaTree(New TreeView, sErr, "HIPAA-837P")
+        Dim oEdi As New CEdiParam With {.cDe = "*"c, .cSe = "~"c}
+        Dim tvD As New TreeView
+        Dim ndRoot As clsNodeD = New clsTreeD().Build(tvD, sFile, ndSRoot, oEdi, sErr)
+        Assert.Equal(sError, sErr)
+        Dim ndError As TreeNode = Ui.Find(ndRoot, sSegment)
+        Assert.Equal("error", ndError.ImageKey)
+        Assert.Equal(sParent, ndError.Parent.Text)
+        Assert.Same(ndRoot, tvD.Nodes(0))
+    End Sub
+
+    <Fact>
+    Public Sub FreeFormOpensWhatTheSchemaRefusesAndMovesAndPastes()
+        Dim sFile As String = Ui.CopyData("claim837.edi", "BHT*0019*00*0123*20261216*1200*CH~", "BHT*0019*00*0123*20261216*1200*CH~XYZ*1~")
+        Dim fMain As FMain = Ui.StartMain()
+        Try
+            Dim oDoc As FDoc = Nothing
+            Dim aSaid As List(Of String) = Ui.Answer(Sub() oDoc = Ui.OpenDoc(fMain, sFile, "HIPAA-837P"), DialogResult.Yes)
+            Assert.Contains("Segment 5 (XYZ*1) does not fit the schema.", aSaid.Single)
+            Assert.EndsWith("(FreeForm)", oDoc.Text)
+            Dim ndSt As clsNodeD = Ui.Find(oDoc.tvD.Nodes(0), "Transaction Set")
+            Assert.Equal(35, ndSt.Nodes.Count)
+            Assert.Equal("???", CType(ndSt.Nodes(2), clsNodeD).DnodeSchema.NodeId)
+
+            Run(oDoc, ndSt.Nodes(1), USER_OP.OP_MOVE_DOWN)
+            Assert.Equal({"ST", "XYZ", "BHT", "NM1"}, Texts(ndSt).Take(4))
+            Assert.Same(ndSt.Nodes(2), oDoc.tvD.SelectedNode)
+            Run(oDoc, ndSt.Nodes(2), USER_OP.OP_COPY)
+            Run(oDoc, ndSt.Nodes(33), USER_OP.OP_PASTE)
+            Assert.Equal({"DTP", "BHT", "SE"}, Texts(ndSt).Skip(33))
+            Assert.Equal("BHT*0019*00*0123*20261216*1200*CH", Ui.Segment(ndSt.Nodes(34)))
+
+            Run(oDoc, oDoc.tvD.Nodes(0), USER_OP.OP_FILE_SAVE)
+            Assert.Contains("~ST*837*0905*005010X222A1~XYZ*1~BHT*", File.ReadAllText(sFile))
+            Assert.Contains("~DTP*472*D8*20261202~BHT*0019*00*0123*20261216*1200*CH~SE*34*0905~", File.ReadAllText(sFile))
+        Finally
+            Ui.Close(fMain)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ValidateRenumbersHlsAndTheEnvelopeAfterADelete()
+        Dim sFile As String = Ui.CopyData("claim837.edi")
+        Dim fMain As FMain = Ui.StartMain()
+        Try
+            Dim oDoc As FDoc = Ui.OpenDoc(fMain, sFile, "HIPAA-837P")
+            Dim ndRoot As TreeNode = oDoc.tvD.Nodes(0)
+            Dim ndHls As clsNodeD = Ui.Find(ndRoot, "Hierarchical Levels")
+            Run(oDoc, ndHls.Nodes(1), USER_OP.OP_DELETE)
+            Run(oDoc, ndRoot, USER_OP.OP_VALIDATE)
+            Assert.Equal({"HL*1**20*1", "HL*2**20*1", "HL*3*2*22*0"}, ndHls.Nodes.Cast(Of TreeNode).Select(Function(n) Ui.Segment(n.FirstNode)))
+            Run(oDoc, ndRoot, USER_OP.OP_FILE_SAVE)
+            Dim aSegments() As String = File.ReadAllText(sFile).TrimEnd("~"c).Split("~"c)
+            Assert.EndsWith("*000000001*0*T*:", aSegments(0))
+            Assert.Equal("GS*HC*SENDER*RECEIVER*20261216*1200*1*X*005010X222A1", aSegments(1))
+            Assert.Equal("ST*837*1*005010X222A1", aSegments(2))
+            Assert.Equal({"SE*22*1", "GE*1*1", "IEA*1*000000001"}, aSegments.Skip(aSegments.Length - 3))
+            Assert.Equal(22, aSegments.Length - 4)
+        Finally
+            Ui.Close(fMain)
+        End Try
+    End Sub
+
+    <Theory>
+    <InlineData(True, "ISA" & vbTab & "00" & vbTab)>
+    <InlineData(False, "ISA,00,")>
+    Public Sub ExportWritesDelimitedLines(ByVal bTab As Boolean, ByVal sStart As String)
+        Dim sFile As String = Ui.CopyData("claim837.edi")
+        Dim sOut As String = sFile & ".txt"
+        Dim fMain As FMain = Ui.StartMain()
+        Try
+            Dim oDoc As FDoc = Ui.OpenDoc(fMain, sFile, "HIPAA-837P")
+            Run(oDoc, oDoc.tvD.Nodes(0), USER_OP.OP_EXPORT_DELIMITED_FILE,
+                CType(Sub(f As Form)
+                          Dim fExport As FExportDelimitedTextFile = CType(f, FExportDelimitedTextFile)
+                          fExport.txtFile.Text = sOut
+                          fExport.rbTab.Checked = bTab
+                          fExport.rbComma.Checked = Not bTab
+                          fExport.cmdOk.PerformClick()
+                      End Sub, Action(Of Form)), DialogResult.OK)
+            Dim aLines() As String = File.ReadAllText(sOut).Split({vbCrLf}, StringSplitOptions.None)
+            Assert.Equal(39, aLines.Length)
+            Assert.StartsWith(sStart, aLines(0))
+            Assert.Equal("IEA" & If(bTab, vbTab, ",") & "1" & If(bTab, vbTab, ",") & "000000905", aLines(37))
+        Finally
+            Ui.Close(fMain)
+        End Try
+    End Sub
+
+End Class
