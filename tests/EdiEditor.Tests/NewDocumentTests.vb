@@ -65,6 +65,37 @@ Public Class NewDocumentTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub OptionsListThePartnerAndSaveIt()
+        Dim sProfile As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Default.TDP")
+        Dim sBefore As String = File.ReadAllText(sProfile)
+        Try
+            Dim aPartners As New List(Of String)
+            Dim fOptions As New FEdiSettings
+            Dim aSaid As List(Of String) = Ui.Answer(
+                Sub() fOptions.ShowDialog(),
+                CType(Sub(f As Form)
+                          Dim fSettings As FEdiSettings = CType(f, FEdiSettings)
+                          aPartners.AddRange(fSettings.cboPartners.Items.Cast(Of String))
+                          aPartners.Add(fSettings.txtHerAddr.Text)
+                          fSettings.txtHerAddr.Text = "NEWPAYER"
+                          fSettings.tc.SelectedIndex = 1
+                          fSettings.cmdSave.PerformClick()
+                          f.Close()
+                      End Sub, Action(Of Form)), DialogResult.OK)
+            Assert.Equal({"Default", "RECEIVER       "}, aPartners)
+            Assert.Equal("Trading partner profile Default settings are saved.", aSaid(1))
+            Dim oEdi As New CEdiParam
+            Dim sError As String = ""
+            CPartner.Read(oEdi, "Default", sError)
+            Assert.Equal("", sError)
+            Assert.Equal("NEWPAYER       ", oEdi.sIsaHerAddr)
+            Assert.Equal("~"c, oEdi.cSe)
+        Finally
+            File.WriteAllText(sProfile, sBefore)
+        End Try
+    End Sub
+
     Private Shared Function Insert(ByVal oDoc As FDoc, ByVal nd As TreeNode, ByVal ParamArray aAnswers() As Object) As List(Of String)
         oDoc.tvD.SelectedNode = nd
         Return Ui.Answer(Sub() oDoc.UserOperation(USER_OP.OP_INSERT_CHILD), aAnswers)

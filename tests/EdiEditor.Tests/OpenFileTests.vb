@@ -30,6 +30,8 @@ Public Class OpenFileTests
             Assert.Equal({"REF*F8*R555588", "REF*EA*MR1234"}, ndClaim.Nodes(1).Nodes.Cast(Of TreeNode).Select(Function(n) Ui.Segment(n)))
             Assert.Equal("HC:99213", ndClaim.Nodes(2).Nodes(1).Nodes(0).Text)
 
+            Assert.StartsWith("  Interchange [Loop 0001 Interchange]" & vbCrLf & "    ISA [ISA Interchange Control Header]", oDoc.PrintDocument)
+
             Dim sBefore As String = File.ReadAllText(sFile)
             Run(oDoc, ndRoot, USER_OP.OP_FILE_SAVE)
             Assert.Equal(sBefore, File.ReadAllText(sFile))
@@ -106,6 +108,36 @@ Public Class OpenFileTests
             Assert.Equal("ST*837*1*005010X222A1", aSegments(2))
             Assert.Equal({"SE*22*1", "GE*1*1", "IEA*1*000000001"}, aSegments.Skip(aSegments.Length - 3))
             Assert.Equal(22, aSegments.Length - 4)
+        Finally
+            Ui.Close(fMain)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SaveForTradingPartnerWritesTheDialogsNumbers()
+        Dim sFile As String = Ui.CopyData("claim837.edi")
+        Dim fMain As FMain = Ui.StartMain()
+        Try
+            Dim oDoc As FDoc = Ui.OpenDoc(fMain, sFile, "HIPAA-837P")
+            Run(oDoc, oDoc.tvD.Nodes(0), USER_OP.OP_SAVE_TP_ENVELOP,
+                CType(Sub(f As Form)
+                          Dim fSave As FSavePartner = CType(f, FSavePartner)
+                          fSave.txtFile.Text = sFile & ".tp"
+                          fSave.txtISA.Text = "500"
+                          fSave.txtGS.Text = "600"
+                          fSave.txtST.Text = "700"
+                          fSave.txtISAinc.Text = "1"
+                          fSave.txtGSinc.Text = "1"
+                          fSave.txtSTinc.Text = "x"
+                          fSave.cmdSave.PerformClick()
+                          fSave.txtSTinc.Text = "1"
+                          fSave.cmdSave.PerformClick()
+                      End Sub, Action(Of Form)), DialogResult.OK)
+            Dim aSegments() As String = File.ReadAllText(sFile & ".tp").TrimEnd("~"c).Split("~"c)
+            Assert.EndsWith("*000000500*0*T*:", aSegments(0))
+            Assert.Equal({"GS*HC*SENDER*RECEIVER*20261216*1200*600*X*005010X222A1", "ST*837*700*005010X222A1"}, aSegments.Skip(1).Take(2))
+            Assert.Equal({"SE*34*700", "GE*1*600", "IEA*1*000000500"}, aSegments.Skip(aSegments.Length - 3))
+            Assert.Contains("*000000905*", File.ReadAllText(sFile))
         Finally
             Ui.Close(fMain)
         End Try
