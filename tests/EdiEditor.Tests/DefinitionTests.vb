@@ -28,6 +28,9 @@ Public Class DefinitionTests
         File.WriteAllText(sFile, "A??*LS*0000*1**Root" & vbCrLf & "[X.TXT*X]")
         Assert.False(oDef.AddBinFile(sFile))
         Assert.False(oDef.AddBinFile(sFile & ".none"))
+        File.WriteAllLines(sFile, {"[EXTRA.TXT*Extra]", "A??*LS*0000*1**Root", "A??*LE"})
+        Assert.True(oDef.AddBinFile(sFile))
+        Assert.Equal(3, oDef.GetTemplatesWithDescription("txt", sDocs))
     End Sub
 
     <Fact>

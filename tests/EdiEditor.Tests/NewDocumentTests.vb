@@ -120,6 +120,7 @@ Public Class NewDocumentTests
             Insert(oDoc, ndHls, Ui.Pick(1), Ui.Pick(1))
             Assert.Equal({"HL*1* *20*1", "HL*2*1*22*0"}, ndHls.Nodes.Cast(Of TreeNode).Select(Function(n) Ui.Segment(n.FirstNode)))
             Assert.Equal("NM1*********", Ui.Segment(Ui.Find(ndHls.Nodes(0), "Billing Provider Name").FirstNode))
+            Assert.True(Ui.Find(ndHls.Nodes(1), "DMG").IsNullNode)
 
             Dim ndEls As clsNodeD = Ui.Find(ndRoot, "Submitter and Receiver")
             Insert(oDoc, ndEls, Ui.Pick(1))

@@ -29,6 +29,17 @@ Public Class OpenFileTests
             Assert.Equal({"CLM", "Claim References", "Service Line", "Service Line"}, Texts(ndClaim))
             Assert.Equal({"REF*F8*R555588", "REF*EA*MR1234"}, ndClaim.Nodes(1).Nodes.Cast(Of TreeNode).Select(Function(n) Ui.Segment(n)))
             Assert.Equal("HC:99213", ndClaim.Nodes(2).Nodes(1).Nodes(0).Text)
+            Assert.True(Ui.Find(ndRoot, "Transaction Set").IsExpanded AndAlso oDoc.tvS.Nodes(0).IsExpanded)
+
+            ' The selected node and its schema node are marked, and the marks move with the selection.
+            Dim ndRef As clsNodeD = CType(ndClaim.Nodes(1).Nodes(0), clsNodeD)
+            oDoc.tvD.SelectedNode = ndRef
+            Assert.NotEqual(Drawing.Color.Empty, ndRef.BackColor)
+            Assert.Equal(ndRef.BackColor, ndRef.DnodeSchema.BackColor)
+            oDoc.tvD.SelectedNode = ndClaim
+            Assert.Equal(Drawing.Color.Empty, ndRef.BackColor)
+            Assert.Equal(Drawing.Color.Empty, ndRef.DnodeSchema.BackColor)
+            Assert.NotEqual(Drawing.Color.Empty, ndClaim.DnodeSchema.BackColor)
 
             Assert.StartsWith("  Interchange [Loop 0001 Interchange]" & vbCrLf & "    ISA [ISA Interchange Control Header]", oDoc.PrintDocument)
 
