@@ -12,12 +12,22 @@ Public Class OpenFileTests
         Return nd.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text)
     End Function
 
-    <Fact>
-    Public Sub ClaimIsParsedIntoItsLoopsAndSavedBackUnchanged()
+    ''' <summary>
+    ''' Runs test on a copy of the claim, opened with the 837P schema in the main window.
+    ''' </summary>
+    Private Shared Sub WithClaim(ByVal test As Action(Of FDoc, String))
         Dim sFile As String = Ui.CopyData("claim837.edi")
         Dim fMain As FMain = Ui.StartMain()
         Try
-            Dim oDoc As FDoc = Ui.OpenDoc(fMain, sFile, "HIPAA-837P")
+            test(Ui.OpenDoc(fMain, sFile, "HIPAA-837P"), sFile)
+        Finally
+            Ui.Close(fMain)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ClaimIsParsedIntoItsLoopsAndSavedBackUnchanged()
+        WithClaim(Sub(oDoc, sFile)
             Dim ndRoot As TreeNode = oDoc.tvD.Nodes(0)
             Assert.Equal(sFile, ndRoot.Text)
             Assert.Equal({"Submitter Name", "Receiver Name"}, Texts(Ui.Find(ndRoot, "Submitter and Receiver")))
@@ -47,9 +57,7 @@ Public Class OpenFileTests
             Run(oDoc, ndRoot, USER_OP.OP_FILE_SAVE)
             Assert.Equal(sBefore, File.ReadAllText(sFile))
             Assert.False(File.Exists(sFile & ".zyx"))
-        Finally
-            Ui.Close(fMain)
-        End Try
+        End Sub)
     End Sub
 
     <Theory>
@@ -103,10 +111,7 @@ Public Class OpenFileTests
 
     <Fact>
     Public Sub ValidateRenumbersHlsAndTheEnvelopeAfterADelete()
-        Dim sFile As String = Ui.CopyData("claim837.edi")
-        Dim fMain As FMain = Ui.StartMain()
-        Try
-            Dim oDoc As FDoc = Ui.OpenDoc(fMain, sFile, "HIPAA-837P")
+        WithClaim(Sub(oDoc, sFile)
             Dim ndRoot As TreeNode = oDoc.tvD.Nodes(0)
             Dim ndHls As clsNodeD = Ui.Find(ndRoot, "Hierarchical Levels")
             Run(oDoc, ndHls.Nodes(1), USER_OP.OP_DELETE)
@@ -119,17 +124,12 @@ Public Class OpenFileTests
             Assert.Equal("ST*837*1*005010X222A1", aSegments(2))
             Assert.Equal({"SE*22*1", "GE*1*1", "IEA*1*000000001"}, aSegments.Skip(aSegments.Length - 3))
             Assert.Equal(22, aSegments.Length - 4)
-        Finally
-            Ui.Close(fMain)
-        End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub SaveForTradingPartnerWritesTheDialogsNumbers()
-        Dim sFile As String = Ui.CopyData("claim837.edi")
-        Dim fMain As FMain = Ui.StartMain()
-        Try
-            Dim oDoc As FDoc = Ui.OpenDoc(fMain, sFile, "HIPAA-837P")
+        WithClaim(Sub(oDoc, sFile)
             Run(oDoc, oDoc.tvD.Nodes(0), USER_OP.OP_SAVE_TP_ENVELOP,
                 CType(Sub(f As Form)
                           Dim fSave As FSavePartner = CType(f, FSavePartner)
@@ -149,20 +149,15 @@ Public Class OpenFileTests
             Assert.Equal({"GS*HC*SENDER*RECEIVER*20261216*1200*600*X*005010X222A1", "ST*837*700*005010X222A1"}, aSegments.Skip(1).Take(2))
             Assert.Equal({"SE*34*700", "GE*1*600", "IEA*1*000000500"}, aSegments.Skip(aSegments.Length - 3))
             Assert.Contains("*000000905*", File.ReadAllText(sFile))
-        Finally
-            Ui.Close(fMain)
-        End Try
+        End Sub)
     End Sub
 
     <Theory>
     <InlineData(True, "ISA" & vbTab & "00" & vbTab)>
     <InlineData(False, "ISA,00,")>
     Public Sub ExportWritesDelimitedLines(ByVal bTab As Boolean, ByVal sStart As String)
-        Dim sFile As String = Ui.CopyData("claim837.edi")
-        Dim sOut As String = sFile & ".txt"
-        Dim fMain As FMain = Ui.StartMain()
-        Try
-            Dim oDoc As FDoc = Ui.OpenDoc(fMain, sFile, "HIPAA-837P")
+        Dim sOut As String = Path.GetTempFileName()
+        WithClaim(Sub(oDoc, sFile)
             Run(oDoc, oDoc.tvD.Nodes(0), USER_OP.OP_EXPORT_DELIMITED_FILE,
                 CType(Sub(f As Form)
                           Dim fExport As FExportDelimitedTextFile = CType(f, FExportDelimitedTextFile)
@@ -175,9 +170,7 @@ Public Class OpenFileTests
             Assert.Equal(39, aLines.Length)
             Assert.StartsWith(sStart, aLines(0))
             Assert.Equal("IEA" & If(bTab, vbTab, ",") & "1" & If(bTab, vbTab, ",") & "000000905", aLines(37))
-        Finally
-            Ui.Close(fMain)
-        End Try
+        End Sub)
     End Sub
 
 End Class
