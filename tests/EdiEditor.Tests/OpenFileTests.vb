@@ -104,6 +104,11 @@ Public Class OpenFileTests
             Run(oDoc, oDoc.tvD.Nodes(0), USER_OP.OP_FILE_SAVE)
             Assert.Contains("~ST*837*0905*005010X222A1~XYZ*1~BHT*", File.ReadAllText(sFile))
             Assert.Contains("~DTP*472*D8*20261202~BHT*0019*00*0123*20261216*1200*CH~SE*34*0905~", File.ReadAllText(sFile))
+
+            ' A new interchange takes its envelope from the document's parameters.
+            Run(oDoc, oDoc.tvD.Nodes(0), USER_OP.OP_INSERT_CHILD)
+            Assert.Equal(2, oDoc.tvD.Nodes(0).Nodes.Count)
+            Assert.Equal(16, Ui.Find(oDoc.tvD.Nodes(0).Nodes(1), "ISA").Nodes.Count)
         Finally
             Ui.Close(fMain)
         End Try
