@@ -115,6 +115,23 @@ Public Class OpenFileTests
     End Sub
 
     <Fact>
+    Public Sub ReadOnlyFileOpensReadOnly()
+        Dim sFile As String = Ui.CopyData("claim837.edi")
+        File.SetAttributes(sFile, FileAttributes.ReadOnly)
+        Dim fMain As FMain = Ui.StartMain()
+        Try
+            Dim oDoc As FDoc = Nothing
+            Assert.Equal({"This file is ready only."}, Ui.Answer(Sub() oDoc = Ui.OpenDoc(fMain, sFile, "HIPAA-837P"), DialogResult.OK))
+            Dim ndHls As clsNodeD = Ui.Find(oDoc.tvD.Nodes(0), "Hierarchical Levels")
+            oDoc.tvD.SelectedNode = ndHls
+            Assert.False(fMain.tbbNewChild.Enabled OrElse fMain.tbbDelete.Enabled)
+            Assert.Contains("is read only", Run(oDoc, ndHls, USER_OP.OP_FILE_SAVE).Single)
+        Finally
+            Ui.Close(fMain)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ValidateRenumbersHlsAndTheEnvelopeAfterADelete()
         WithClaim(Sub(oDoc, sFile)
             Dim ndRoot As TreeNode = oDoc.tvD.Nodes(0)
