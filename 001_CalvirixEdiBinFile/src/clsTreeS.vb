@@ -18,6 +18,7 @@ Public Class clsTreeS
         Dim ndDE As clsNodeS = Nothing
         Dim sLine As String = ""
         Dim n As Integer = 0
+        Dim nLine As Integer = 0
 
         sErr = ""
         tvS.Nodes.Clear()
@@ -25,6 +26,7 @@ Public Class clsTreeS
             Do While n < aLines.Count
                 sLine = CStr(aLines(n))
                 n += 1
+                nLine = n
                 Dim aWork() As String = sLine.Split("*"c)
                 Dim nEnd As Integer = Array.IndexOf(New String() {"LE", "HLE", "ELE", "ESE"}, aWork(aWork.Length - 1))
                 If aWork(0) = "A??" AndAlso aWork.Length = 2 AndAlso nEnd >= 0 Then
@@ -68,7 +70,7 @@ Public Class clsTreeS
                             Else
                                 ndSegment = Nothing
                                 aOpen.Push(nd)
-                                aOpenLine.Push(n)
+                                aOpenLine.Push(nLine)
                             End If
                         Case Else
                             Throw New modDef.AppEdiBinIllogicEx("unknown line type")
@@ -77,12 +79,12 @@ Public Class clsTreeS
             Loop
             If ndRoot Is Nothing OrElse aOpen.Count > 0 Then
                 ' The error names the innermost loop that is still open.
-                If aOpen.Count > 0 Then n = CInt(aOpenLine.Peek)
-                sLine = If(n > 0, CStr(aLines(n - 1)), "")
+                If aOpen.Count > 0 Then nLine = CInt(aOpenLine.Peek)
+                sLine = If(nLine > 0, CStr(aLines(nLine - 1)), "")
                 Throw New modDef.AppEdiBinIllogicEx("a loop is not closed")
             End If
         Catch ex As Exception
-            sErr = sName & " line " & n & " (" & sLine & "): " & ex.Message
+            sErr = sName & " line " & nLine & " (" & sLine & "): " & ex.Message
             Return Nothing
         End Try
 
