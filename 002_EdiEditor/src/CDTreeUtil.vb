@@ -165,7 +165,8 @@ Public Class CDTreeUtil
     End Sub
 
     ''' <summary>
-    ''' Branches add the segments below them but are not counted themselves. DE nodes are ignored.
+    ''' Branches add the segments below them but are not counted themselves. DE nodes are ignored,
+    ''' and so are segments with no DE children, which the writer does not write.
     ''' </summary>
     Private Shared Function GetTotalSegmentCount(ByVal ndRoot As clsNodeD) As Integer
         Dim n As Integer
@@ -175,7 +176,7 @@ Public Class CDTreeUtil
         For Each nd In ndRoot.Nodes
             Select Case nd.DNodeType
                 Case SDNode.Segment
-                    n += 1
+                    If nd.Nodes.Count > 0 Then n += 1
                 Case SDNode.Branch
                     n += GetTotalSegmentCount(nd)
             End Select

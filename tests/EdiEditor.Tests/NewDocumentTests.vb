@@ -138,4 +138,32 @@ Public Class NewDocumentTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ValidateCountsOnlyTheSegmentsTheSaveWrites()
+        Dim fMain As FMain = Ui.StartMain()
+        Try
+            Dim oEdi As New CEdiParam
+            Dim sError As String = ""
+            CPartner.Read(oEdi, "HIPAA-837P", sError)
+            Dim oDoc As New FDoc
+            oDoc.SetParam("", "HIPAA-837P", oEdi)
+            oDoc.MdiParent = fMain
+            oDoc.Show()
+            Dim ndRoot As TreeNode = oDoc.tvD.Nodes(0)
+            Dim ndHls As clsNodeD = Ui.Find(ndRoot, "Hierarchical Levels")
+            Insert(oDoc, ndHls, Ui.Pick(0))
+            Insert(oDoc, ndHls, Ui.Pick(1), Ui.Pick(1))
+            Assert.True(Ui.Find(ndHls.Nodes(1), "DMG").IsNullNode)
+            oDoc.tvD.SelectedNode = ndRoot
+            oDoc.UserOperation(USER_OP.OP_VALIDATE)
+            Dim sFile As String = Path.GetTempFileName()
+            CDiskIO.SaveAs(sFile, CType(ndRoot, clsNodeD), oEdi, sError)
+            Dim aSegments As List(Of String) = File.ReadAllText(sFile).TrimEnd("~"c).Split("~"c).ToList()
+            Dim aTransaction As List(Of String) = aSegments.Skip(aSegments.FindIndex(Function(s) s.StartsWith("ST*"))).TakeWhile(Function(s) Not s.StartsWith("GE*")).ToList()
+            Assert.Equal("SE*" & aTransaction.Count & "*1", aTransaction.Last)
+        Finally
+            Ui.Close(fMain)
+        End Try
+    End Sub
+
 End Class
