@@ -924,12 +924,15 @@ Partial Public Class FMain
             moReader = New IO.StringReader(msPrintFile)
 
             If bPreview Then
+                ' Mono's preview dialog leaves its preview controller in the document, so the old one is put back.
+                Dim oController As Printing.PrintController = moPrintDocument.PrintController
                 Dim oPrintPreviewDlg As New PrintPreviewDialog
                 With oPrintPreviewDlg
                     .Document = moPrintDocument
                     .WindowState = FormWindowState.Maximized
                 End With
                 oPrintPreviewDlg.ShowDialog()
+                moPrintDocument.PrintController = oController
             Else
                 If moPrintDlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     moPrintDocument.Print()

@@ -60,6 +60,28 @@ Public Class OpenFileTests
         End Sub)
     End Sub
 
+    <Fact>
+    Public Sub PrintPreviewLeavesThePrintControllerAsItWas()
+        WithClaim(Sub(oDoc, sFile)
+            Dim fMain As FMain = CType(oDoc.MdiParent, FMain)
+            Dim oPrint As Drawing.Printing.PrintDocument = CType(GetType(FMain).GetProperty("moPrintDocument", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(fMain), Drawing.Printing.PrintDocument)
+            Dim oController As Drawing.Printing.PrintController = oPrint.PrintController
+            Dim bPreviewed As Boolean
+            Ui.Answer(Sub() fMain.mnuFilePrintPreview.PerformClick(),
+                      CType(Sub(f As Form)
+                                ' The dialog puts its own controller in the document once it draws the preview.
+                                Dim dtEnd As Date = Now.AddSeconds(5)
+                                Do Until oPrint.PrintController IsNot oController OrElse Now > dtEnd
+                                    Application.DoEvents()
+                                Loop
+                                bPreviewed = TypeOf f Is PrintPreviewDialog AndAlso oPrint.PrintController IsNot oController
+                                f.Close()
+                            End Sub, Action(Of Form)))
+            Assert.True(bPreviewed)
+            Assert.Same(oController, oPrint.PrintController)
+        End Sub)
+    End Sub
+
     <Theory>
     <InlineData("BHT*0019*00*0123*20261216*1200*CH~", "XYZ*1", "Segment 5 (XYZ*1) does not fit the schema.", "Transaction Set")>
     <InlineData("N3*9 HARBOR RD~", "N3*9 HARBOR RD*SUITE 2*ROOM 3", "Segment 26 (N3*9 HARBOR RD*SUITE 2*ROOM 3) has more elements than its schema has DEs.", "Billing Provider Name")>
