@@ -31,6 +31,10 @@ Partial Public Class FMain
         ' a maximised state.
         My.Settings.winLocation = Location
         My.Settings.winSize = Size
+        ' Mono saves a setting never assigned in this run as empty, so each is given its own value.
+        For Each p As System.Configuration.SettingsProperty In My.Settings.Properties
+            My.Settings(p.Name) = My.Settings(p.Name)
+        Next
         My.Settings.Save()
     End Sub
 

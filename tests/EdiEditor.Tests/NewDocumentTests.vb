@@ -31,6 +31,22 @@ Public Class NewDocumentTests
     End Sub
 
     <Fact>
+    Public Sub ClosingTheMainWindowKeepsTheDefaultSettings()
+        Dim oSettings As EdiEditor.My.MySettings = EdiEditor.My.MySettings.Default
+        ' A first run: no settings saved for the tests yet.
+        Dim sData As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
+        For Each sDir As String In Directory.GetDirectories(sData, "EdiEditor.Tests_*", SearchOption.AllDirectories)
+            Directory.Delete(sDir, True)
+        Next
+        oSettings.Reload()
+        Ui.Close(Ui.StartMain())
+        oSettings.Reload()
+        Assert.Equal("edi", oSettings.EdiFileExt)
+        Assert.Equal(188, oSettings.nTvdWidth)
+        Assert.True(oSettings.bExpandGs)
+    End Sub
+
+    <Fact>
     Public Sub FileNewListsTemplatesAndBuildsAClaimWithTheProfileEnvelope()
         Dim fMain As FMain = Ui.StartMain()
         Try
