@@ -662,7 +662,8 @@ Partial Public Class FMain
     Private Sub HelpIndex(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles mnuHelpIndex.Click
 
-        Help.ShowHelpIndex(Me, "EdiEditor.chm")
+        ' Mono's ShowHelpIndex does nothing, so the help file is opened as Help > Contents opens it.
+        Help.ShowHelp(Me, "EdiEditor.chm")
     End Sub
 #End Region
 

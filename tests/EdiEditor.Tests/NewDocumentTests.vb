@@ -30,6 +30,37 @@ Public Class NewDocumentTests
         End Try
     End Sub
 
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub HelpContentsAndIndexHandTheHelpFileToTheViewer(ByVal bIndex As Boolean)
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(sDir)
+        Dim sViewer As String = Path.Combine(sDir, "viewer")
+        Dim sArgs As String = Path.Combine(sDir, "args")
+        File.WriteAllText(sViewer, "#!/bin/sh" & vbLf & "printf '%s\n' ""$PWD"" ""$@"" > " & sArgs & vbLf)
+        Process.Start("chmod", "+x " & sViewer).WaitForExit()
+        Dim sCurrent As String = Directory.GetCurrentDirectory()
+        Dim fMain As FMain = Ui.StartMain()
+        Try
+            Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", sViewer)
+            Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
+            Dim mnu As ToolStripMenuItem = If(bIndex, fMain.mnuHelpIndex, fMain.mnuHelpContents)
+            mnu.PerformClick()
+            Dim dtEnd As Date = Now.AddSeconds(5)
+            Do Until File.Exists(sArgs) AndAlso File.ReadAllLines(sArgs).Length = 2 OrElse Now > dtEnd
+                Threading.Thread.Sleep(50)
+            Loop
+            Dim aLines() As String = File.ReadAllLines(sArgs)
+            Assert.Equal({AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c), "EdiEditor.chm"}, aLines)
+            Assert.True(File.Exists(Path.Combine(aLines(0), aLines(1))))
+        Finally
+            Directory.SetCurrentDirectory(sCurrent)
+            Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", Nothing)
+            Ui.Close(fMain)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ClosingTheMainWindowKeepsTheDefaultSettings()
         Dim oSettings As EdiEditor.My.MySettings = EdiEditor.My.MySettings.Default
