@@ -148,23 +148,32 @@ Public Class NewDocumentTests
         Return Ui.Answer(Sub() oDoc.UserOperation(USER_OP.OP_INSERT_CHILD), aAnswers)
     End Function
 
+    ''' <summary>
+    ''' A new 837P claim with the partner profile's envelope, and a billing provider HL and a
+    ''' subscriber HL inserted into its hierarchical levels.
+    ''' </summary>
+    Private Shared Function NewClaim(ByVal fMain As FMain, ByVal oEdi As CEdiParam) As FDoc
+        Dim sError As String = ""
+        CPartner.Read(oEdi, "HIPAA-837P", sError)
+        Assert.Equal("", sError)
+        Dim oDoc As New FDoc
+        oDoc.SetParam("", "HIPAA-837P", oEdi)
+        oDoc.MdiParent = fMain
+        oDoc.Show()
+        Dim ndHls As clsNodeD = Ui.Find(oDoc.tvD.Nodes(0), "Hierarchical Levels")
+        Insert(oDoc, ndHls, Ui.Pick(0))
+        Insert(oDoc, ndHls, Ui.Pick(1), Ui.Pick(1))
+        Return oDoc
+    End Function
+
     <Fact>
     Public Sub InsertChildAddsKeyedLoopsAndSegmentsUpToTheirLimits()
         Dim fMain As FMain = Ui.StartMain()
         Try
-            Dim oEdi As New CEdiParam
-            Dim sError As String = ""
-            CPartner.Read(oEdi, "HIPAA-837P", sError)
-            Assert.Equal("", sError)
-            Dim oDoc As New FDoc
-            oDoc.SetParam("", "HIPAA-837P", oEdi)
-            oDoc.MdiParent = fMain
-            oDoc.Show()
+            Dim oDoc As FDoc = NewClaim(fMain, New CEdiParam)
             Dim ndRoot As TreeNode = oDoc.tvD.Nodes(0)
 
             Dim ndHls As clsNodeD = Ui.Find(ndRoot, "Hierarchical Levels")
-            Insert(oDoc, ndHls, Ui.Pick(0))
-            Insert(oDoc, ndHls, Ui.Pick(1), Ui.Pick(1))
             Assert.Equal({"HL*1* *20*1", "HL*2*1*22*0"}, ndHls.Nodes.Cast(Of TreeNode).Select(Function(n) Ui.Segment(n.FirstNode)))
             Assert.Equal("NM1*********", Ui.Segment(Ui.Find(ndHls.Nodes(0), "Billing Provider Name").FirstNode))
             Assert.True(Ui.Find(ndHls.Nodes(1), "DMG").IsNullNode)
@@ -190,21 +199,14 @@ Public Class NewDocumentTests
         Dim fMain As FMain = Ui.StartMain()
         Try
             Dim oEdi As New CEdiParam
-            Dim sError As String = ""
-            CPartner.Read(oEdi, "HIPAA-837P", sError)
-            Dim oDoc As New FDoc
-            oDoc.SetParam("", "HIPAA-837P", oEdi)
-            oDoc.MdiParent = fMain
-            oDoc.Show()
+            Dim oDoc As FDoc = NewClaim(fMain, oEdi)
             Dim ndRoot As TreeNode = oDoc.tvD.Nodes(0)
-            Dim ndHls As clsNodeD = Ui.Find(ndRoot, "Hierarchical Levels")
-            Insert(oDoc, ndHls, Ui.Pick(0))
-            Insert(oDoc, ndHls, Ui.Pick(1), Ui.Pick(1))
-            Assert.True(Ui.Find(ndHls.Nodes(1), "DMG").IsNullNode)
+            Assert.True(Ui.Find(ndRoot, "DMG").IsNullNode)
             oDoc.tvD.SelectedNode = ndRoot
             oDoc.UserOperation(USER_OP.OP_VALIDATE)
+            ' Saved as File > Save writes it, without its file dialog.
             Dim sFile As String = Path.GetTempFileName()
-            CDiskIO.SaveAs(sFile, CType(ndRoot, clsNodeD), oEdi, sError)
+            CDiskIO.SaveAs(sFile, CType(ndRoot, clsNodeD), oEdi, "")
             Dim aSegments As List(Of String) = File.ReadAllText(sFile).TrimEnd("~"c).Split("~"c).ToList()
             Dim aTransaction As List(Of String) = aSegments.Skip(aSegments.FindIndex(Function(s) s.StartsWith("ST*"))).TakeWhile(Function(s) Not s.StartsWith("GE*")).ToList()
             Assert.Equal("SE*" & aTransaction.Count & "*1", aTransaction.Last)
