@@ -1,5 +1,6 @@
 ''' <summary>
-''' The main window behind the licence check, File > New, and inserting children into a new claim.
+''' The main window behind the licence check (its menus, help and settings), File > New, and
+''' inserting children into a new claim.
 ''' </summary>
 Public Class NewDocumentTests
 
