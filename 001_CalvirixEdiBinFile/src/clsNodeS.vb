@@ -345,6 +345,7 @@ Public Class clsNodeS
             For Each oPI In moPrintItems
                 Select Case oPI.mnPrintType
                     Case FormPrintType.FormPrintNone
+                        sItem = "*0*"
                     Case FormPrintType.FormPrintFixString
                         sItem = "*1*"
                     Case FormPrintType.FormPrintSelect
@@ -707,25 +708,26 @@ Public Class clsNodeS
         Dim aWork() As String = s.Split("*".ToCharArray)
         If aWork.Length > 2 Then
             'this is a table to db mapping
-            msMapTable = aWork(2)
+            AddDbTableMapping(aWork(2))
         End If
     End Sub
     Private Sub SetupPrint(ByVal s As String)
         Dim aWork() As String = s.Split("*".ToCharArray)
-        Dim nPrintItem As New FormPrintInstruction
-        If aWork.Length > 2 Then
-            ' The third field selects the print type. Type 1 also reads the area from the fourth
-            ' field, type 2 takes no area, and other codes add no item.
-            Select Case Integer.Parse(aWork(2))
-                Case 1
-                    nPrintItem.mnPrintType = FormPrintType.FormPrintFixString
-                    Me.SetPrintArea(nPrintItem, aWork(3))
-                    moPrintItems.Add(nPrintItem)
-                Case 2
-                    nPrintItem.mnPrintType = FormPrintType.FormPrintSelect
+        Dim nPrintItem As FormPrintInstruction
+        ' Read as PrintInstruction writes it: seven fields for each item,
+        ' A??*PRT*scope*code*key*data*x,y,w,h. Codes 0 to 7 are the print types; others add no item.
+        For i As Integer = 0 To aWork.Length - 7 Step 7
+            nPrintItem = New FormPrintInstruction
+            Select Case Integer.Parse(aWork(i + 3))
+                Case 0 To 7
+                    nPrintItem.msScope = aWork(i + 2)
+                    nPrintItem.mnPrintType = CType(Integer.Parse(aWork(i + 3)), FormPrintType)
+                    nPrintItem.sKey = aWork(i + 4)
+                    nPrintItem.sPrintData = aWork(i + 5)
+                    Me.SetPrintArea(nPrintItem, aWork(i + 6))
                     moPrintItems.Add(nPrintItem)
             End Select
-        End If
+        Next
     End Sub
     Private Sub SetPrintArea(ByVal oItem As FormPrintInstruction, ByVal s As String)
         Dim aWork As String() = s.Split(",".ToCharArray)
@@ -772,7 +774,12 @@ Public Class clsNodeS
     End Sub
     '*************** New node string formatter ***************
     Private Function LoopStart() As String
-        Return "A??*LS*" & msLoopName & "*" & mnRepeatMax.ToString & "*" & msKey & "*" & msDescription
+        Dim sNew As String = "A??*LS*" & msLoopName & "*" & mnRepeatMax.ToString & "*" & msKey & "*" & msDescription
+        ' A loop read with the seventh field, the key DE position, has its key segment position set to 1.
+        If mnKeySegmentPos > 0 Then
+            sNew &= "*" & mnKeyDEPos.ToString
+        End If
+        Return sNew
     End Function
     Private Function LoopEnd() As String
         Return "A??*LE"

@@ -203,6 +203,7 @@ Friend Class CDEqvHL
                         'this is an error.
                         CUtil.gfError("Invalid HL number:" & s)
                         ' One unreadable HL number aborts the whole add.
+                        fSC.Dispose()
                         Return False
                     End If
                 End If
@@ -214,6 +215,7 @@ Friend Class CDEqvHL
             Else
                 bRt = False
             End If
+            fSC.Dispose()
         End If
 
         GetHLParentAndNext = bRt

@@ -74,9 +74,9 @@ Friend Class CDiskIO
                 ReDim Preserve sDE(j)
 
                 sDE(j) = child.Text
-                child = CType(child.NextNode, clsNodeD)
                 j += 1
             End If
+            child = CType(child.NextNode, clsNodeD)
         Loop
         sLine = Join(sDE, CStr(oEdi.cDe))
 

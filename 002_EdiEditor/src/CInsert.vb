@@ -89,6 +89,7 @@ Class CInsert
               CDEqvSegment.NewChild(ndAnchor, ndTmp)
           End Select
         End If
+        dlg.Dispose()
       End If
     End If
   End Sub

@@ -42,7 +42,7 @@ Public Class CNullNode
         Dim ndS As clsNodeS
         ndS = ndRootDoc.Dnodeschema.FirstNode
         ' For each schema child with no matching document child, a placeholder is inserted right
-        ' after the document node of the preceding schema sibling.
+        ' after the document node of the preceding schema sibling, or first when there is none.
         Do While ndS Is Nothing = False
 
           ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -69,7 +69,7 @@ Public Class CNullNode
             If ndNew Is Nothing Then Exit Do
 
             If ndAnchor Is Nothing Then
-              ndRootDoc.Nodes.Add(ndNew)
+              ndRootDoc.Nodes.Insert(0, ndNew)
             Else
               ndRootDoc.Nodes.Insert(ndAnchor.Index + 1, ndNew)
             End If
@@ -204,11 +204,11 @@ Public Class CNullNode
     Dim ndAnchor As clsNodeD = Nothing
     If ndS Is Nothing = False Then
       ''''''''''''''''''''''''''''''''''''''''''''''''''''
-      ' Find the anchor node to do the insert after
+      ' Find the anchor node to do the insert after: the last of its repeats
       ''''''''''''''''''''''''''''''''''''''''''''''''''''
       ndAnchor = ndRootDoc.FirstNode
       Do Until ndAnchor Is Nothing
-        If ndAnchor.DnodeSchema Is ndS Then
+        If ndAnchor.DnodeSchema Is ndS AndAlso (ndAnchor.NextNode Is Nothing OrElse CType(ndAnchor.NextNode, clsNodeD).DnodeSchema IsNot ndS) Then
           Exit Do
         Else
           ndAnchor = ndAnchor.NextNode

@@ -180,8 +180,8 @@ Public Class CPartner
         ReDim aDE(2)
         aDE(0) = "IEA"
         aDE(1) = "1"
-        ' Not zero-padded, unlike ISA element 13.
-        aDE(2) = oEDI.nIsaNo.ToString
+        ' Nine digits, as ISA element 13, which it must match.
+        aDE(2) = FixLengthNo(oEDI.nIsaNo, 9)
     End Sub
 #End Region
 

@@ -86,7 +86,7 @@ Partial Class FAbout
         Me.lblCompany.Cursor = System.Windows.Forms.Cursors.Default
         Me.lblCompany.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblCompany.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.lblCompany.Location = New System.Drawing.Point(24, 130)
+        Me.lblCompany.Location = New System.Drawing.Point(24, 190)
         Me.lblCompany.Name = "lblCompany"
         Me.lblCompany.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.lblCompany.Size = New System.Drawing.Size(261, 17)
@@ -125,7 +125,7 @@ Partial Class FAbout
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(493, 198)
+        Me.ClientSize = New System.Drawing.Size(493, 215)
         Me.Controls.Add(Me.llWeb)
         Me.Controls.Add(Me.cmdOK)
         Me.Controls.Add(Me.lblLicense)

@@ -171,12 +171,15 @@ Public Class FDoc
                                tvD.Nodes(0), _
                                moEdi, _
                                sErRet)
-                ' An error returned through sErRet does not restore anything, so the backup file
-                ' stays on disk beside whatever was written.
+                ' An error returned through sErRet puts the backup back in place of what was written.
                 If sErRet.Length > 0 Then
                     ' IO error
                     sErRet = "Could not save " & sFile & _
                        vbNewLine & "Disk IO error:" & sErRet
+                    If sBackupFile.Length > 0 AndAlso System.IO.File.Exists(sBackupFile) Then
+                        System.IO.File.Delete(sFile)
+                        System.IO.File.Move(sBackupFile, sFile)
+                    End If
                 Else
                     bSucceed = True
                     If sBackupFile.Length > 0 AndAlso System.IO.File.Exists(sBackupFile) Then
@@ -235,6 +238,7 @@ Public Class FDoc
                     ' An empty value needs confirming before it replaces existing text.
                     If MsgBoxResult.Yes = MsgBox("Set value to empty string ?", MsgBoxStyle.YesNo, "EDI Editor") Then
                         bCancel = False
+                        SetFileDirty(True)
                     Else
                         bCancel = True
                     End If
@@ -745,10 +749,8 @@ Public Class FDoc
         If bShow Then
             'first time it is shown
             tvD.BeginUpdate()
-            ' For Each over tvD.Nodes reaches only the top-level nodes; checks on deeper nodes are
-            ' kept.
             For Each nd In tvD.Nodes
-                nd.Checked = False
+                UncheckTree(nd)
             Next
             tvD.EndUpdate()
         End If
@@ -770,7 +772,7 @@ Public Class FDoc
 
         ' uncheck all doc nodes first
         For Each nd In tvD.Nodes
-            nd.Checked = False
+            UncheckTree(nd)
         Next
         tvD.EndUpdate()
 
@@ -788,5 +790,11 @@ Public Class FDoc
         tvD.EndUpdate()
     End Sub
 
+    Private Sub UncheckTree(ByVal nd As TreeNode)
+        nd.Checked = False
+        For Each ndC As TreeNode In nd.Nodes
+            UncheckTree(ndC)
+        Next
+    End Sub
 
 End Class

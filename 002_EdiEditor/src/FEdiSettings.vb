@@ -45,8 +45,9 @@ Public Class FEdiSettings
                 Exit Sub
             End If
 
+            ' ReadPartnerSettings names the new partner only when it loads, so a failed load does not
+            ' save the boxes' values under its name.
             Call ReadPartnerSettings(sNewPartner)
-            msPartner = sNewPartner
         End If
     End Sub
 
@@ -77,6 +78,7 @@ Public Class FEdiSettings
         If (sError.Length > 0) Then
             Call gfError("Could not load partner setting: " + sPartner)
         Else
+            msPartner = sPartner
             With oEdiParam
                 Me.txtDeSeparator.Text = C2String(.cDe)
                 Me.txtSegmentSeparator.Text = C2String(.cSe)
@@ -160,14 +162,14 @@ Public Class FEdiSettings
     End Function
 
     ''' <summary>
-    ''' Parses a separator typed into a text box. Text of two or more characters is read as "CR",
-    ''' "LF" (in any case) or a decimal character code below 128. Any other such text shows an error
-    ''' and falls back to CR. A single character is taken as it is, so "9" means the digit nine, not
+    ''' Parses a separator typed into a text box. Text of two or more characters, or none, is read as
+    ''' "CR", "LF" (in any case) or a decimal character code below 128. Any other such text shows an
+    ''' error and falls back to CR. A single character is taken as it is, so "9" means the digit nine, not
     ''' code 9.
     ''' </summary>
     Private Function String2C(ByVal sValue As String) As Char
         Dim cRet As Char = "?"c
-        If (Len(sValue) > 1) Then
+        If (Len(sValue) <> 1) Then
             sValue = sValue.ToUpper()
             Select Case sValue
                 Case "CR"

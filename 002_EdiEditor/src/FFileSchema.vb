@@ -18,6 +18,7 @@ Partial Friend Class FFileSchema
         If frm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             gfOpen = frm.sSchemaFile
         End If
+        frm.Dispose()
     End Function
 
     Private Sub frmFileNew_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -70,7 +71,7 @@ Partial Friend Class FFileSchema
             ' dialog open.
             Me.DialogResult = Windows.Forms.DialogResult.None
         Else
-            sSchemaFile = Trim(lvc.FocusedItem.Text)
+            sSchemaFile = Trim(lvc.SelectedItems(0).Text)
             Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub

@@ -273,7 +273,7 @@ Partial Class FMain
         'mnuEditDelete
         '
         Me.mnuEditDelete.Name = "mnuEditDelete"
-        Me.mnuEditDelete.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.A), System.Windows.Forms.Keys)
+        Me.mnuEditDelete.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.D), System.Windows.Forms.Keys)
         Me.mnuEditDelete.Size = New System.Drawing.Size(197, 22)
         Me.mnuEditDelete.Text = "&Delete"
         '

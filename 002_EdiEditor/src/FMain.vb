@@ -937,6 +937,7 @@ Partial Public Class FMain
                     .WindowState = FormWindowState.Maximized
                 End With
                 oPrintPreviewDlg.ShowDialog()
+                oPrintPreviewDlg.Dispose()
                 moPrintDocument.PrintController = oController
             Else
                 If moPrintDlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -963,8 +964,10 @@ Partial Public Class FMain
 
         mnCurrentPage = 0
         mnTotalPages = 1
-        ' Clears any line left over from a previous run so it does not start the next output.
+        ' Clears any line left over from a previous run so it does not start the next output, and
+        ' reads the text from its start again, as a print from the preview follows the preview.
         msPrintLine = Nothing
+        moReader = New IO.StringReader(msPrintFile)
     End Sub
 
     '**************************************************************************
@@ -1003,8 +1006,8 @@ Partial Public Class FMain
             Else
                 'check if the line can be printed
                 sz = e.Graphics.MeasureString(sLine, moPrintFont, nWidth)
-                'start another page
-                If Convert.ToInt32(sz.Height) + nYPos > nHeight Then
+                'start another page, unless the page is still empty: a line taller than a page is cut
+                If Convert.ToInt32(sz.Height) + nYPos > nHeight AndAlso nYPos > 0 Then
                     'more pages
                     nYPos = 0
                     msPrintLine = sLine
@@ -1012,8 +1015,8 @@ Partial Public Class FMain
                 End If
 
                 e.Graphics.DrawString(sLine, moPrintFont, System.Drawing.Brushes.Black(), _
-                        moPrintDocument.DefaultPageSettings.Margins.Left, _
-                        moPrintDocument.DefaultPageSettings.Margins.Top + nYPos)
+                        New RectangleF(moPrintDocument.DefaultPageSettings.Margins.Left, _
+                        moPrintDocument.DefaultPageSettings.Margins.Top + nYPos, nWidth, nHeight - nYPos))
                 nYPos += CInt(sz.Height)
 
                 sLine = Nothing

@@ -24,8 +24,10 @@ Public Class FSavePartner
             nISAi = [oF].nISAi
             nGSi = [oF].nGSi
             nSTi = [oF].nSTi
+            [oF].Dispose()
             Return True
         Else
+            [oF].Dispose()
             Return False
         End If
     End Function
@@ -43,7 +45,7 @@ Public Class FSavePartner
         ' final branch sets OK, which closes it.
         Me.DialogResult = DialogResult.None
 
-        If txtFile.Text.Length = 0 Then
+        If txtFile.Text.Trim.Length = 0 Then
             CUtil.gfInfo("You did not specify an output file.")
         ElseIf Not Long.TryParse(txtISA.Text, nISA) Then
             CUtil.gfInfo("Invalid Interchange control number.")

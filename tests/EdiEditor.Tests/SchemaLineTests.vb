@@ -5,6 +5,7 @@ Public Class SchemaLineTests
 
     <Theory>
     <InlineData("A??*LS*2300*100**Claim Information", "A??*LE", "Loop 2300 Claim Information")>
+    <InlineData("A??*LS*2010AA*1*85*Billing Provider Name*1", "A??*LE", "Loop 2010AA Billing Provider Name")>
     <InlineData("A??*HLS*1*3*Hierarchical Levels", "A??*HLE", "HL Hierarchical Levels")>
     <InlineData("A??*ELS*1*1*Submitter and Receiver", "A??*ELE", "E Loops-Submitter and Receiver")>
     <InlineData("A??*ESS*1*Claim References", "A??*ESE", "E Segments-Claim References")>
@@ -52,12 +53,19 @@ Public Class SchemaLineTests
     <Fact>
     Public Sub MapAndPrintInstructions()
         Dim ndMap As New clsNodeS("NM1*00*R*1*Patient Name", "A??*MAP*PATIENT")
-        Assert.Equal("PATIENT", ndMap.MapTable)
-        Dim ndPrint As New clsNodeS("NM1*00*R*1*Patient Name", "A??*PRT*1*10,20,30,40")
-        Dim oItem As FormPrintInstruction = CType(ndPrint.FormPrintInstructions(0), FormPrintInstruction)
-        Assert.Equal(FormPrintType.FormPrintFixString, oItem.mnPrintType)
-        Assert.Equal(40.0F, oItem.mnPrintH)
-        Assert.Equal("A??*PRT**1***10,20,30,40", ndPrint.PrintInstruction)
+        Dim nMapType As DbMapType
+        Dim sTable As String = Nothing
+        ndMap.GetDbMapping(nMapType, sTable)
+        Assert.Equal(DbMapType.DbMapTable, nMapType)
+        Assert.Equal("PATIENT", sTable)
+        ' Each print item is read back as PrintInstruction writes it.
+        Dim sPrint As String = "A??*PRT*FORM*1*NAME*Patient*10,20,30,40*A??*PRT*FORM*6*TOTAL*CLM02*1,2,3,4"
+        Dim ndPrint As New clsNodeS("NM1*00*R*1*Patient Name", sPrint)
+        Dim oItem As FormPrintInstruction = CType(ndPrint.FormPrintInstructions(1), FormPrintInstruction)
+        Assert.Equal(FormPrintType.FormPrintVariable, oItem.mnPrintType)
+        Assert.Equal("TOTAL", oItem.sKey)
+        Assert.Equal(4.0F, oItem.mnPrintH)
+        Assert.Equal(sPrint, ndPrint.PrintInstruction)
         Assert.Equal("", ndMap.PrintInstruction)
         Assert.Throws(Of modDef.AppEdiBinIllogicEx)(Function() New clsNodeS("NM1*00*R*1*Name", "A??*XYZ*1"))
         Assert.Throws(Of modDef.AppEdiBinIllogicEx)(Function() New clsNodeS("NM1*00*R*1*Name", "B??*MAP*T"))
