@@ -102,6 +102,7 @@ Public Class NewDocumentTests
             Assert.EndsWith("*^*00501*000000001*0*T*:", sIsa)
             Assert.StartsWith("GS*HC*SENDER*RECEIVER*" & Now.ToString("yyMMdd") & "*", Ui.Segment(Ui.Find(ndRoot, "GS")))
             Assert.Equal("ST*837*1", Ui.Segment(Ui.Find(ndRoot, "ST")))
+            Assert.Equal("IEA*1*000000001", Ui.Segment(Ui.Find(ndRoot, "IEA")))
             Assert.Equal("BHT******", Ui.Segment(Ui.Find(ndRoot, "BHT")))
             For Each sPlaceholder As String In {"Submitter and Receiver", "Hierarchical Levels"}
                 Dim nd As clsNodeD = Ui.Find(ndRoot, sPlaceholder)
@@ -117,6 +118,7 @@ Public Class NewDocumentTests
     Public Sub OptionsListThePartnerAndSaveIt()
         Dim sProfile As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Default.TDP")
         Dim sBefore As String = File.ReadAllText(sProfile)
+        Dim sBad As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Bad.TDP")
         Try
             Dim aPartners As New List(Of String)
             Dim fOptions As New FEdiSettings
@@ -139,8 +141,34 @@ Public Class NewDocumentTests
             Assert.Equal("", sError)
             Assert.Equal("NEWPAYER       ", oEdi.sIsaHerAddr)
             Assert.Equal("~"c, oEdi.cSe)
+
+            ' A profile that does not load is not saved over, and an empty separator is refused.
+            File.WriteAllText(sBad, "ISA*00")
+            Dim work As Action(Of Form) =
+                Sub(f As Form)
+                    ' The load error comes first when the bad profile is listed first.
+                    If TypeOf f IsNot FEdiSettings Then
+                        f.DialogResult = DialogResult.OK
+                        Return
+                    End If
+                    Dim fSettings As FEdiSettings = CType(f, FEdiSettings)
+                    fSettings.cboPartners.SelectedItem = "Default"
+                    fSettings.cboPartners.SelectedItem = "Bad"
+                    fSettings.tc.SelectedIndex = 1
+                    fSettings.txtSegmentSeparator.Text = ""
+                    fSettings.cmdSave.PerformClick()
+                    f.Close()
+                End Sub
+            aSaid = Ui.Answer(Sub() Call New FEdiSettings().ShowDialog(), work, work)
+            Assert.Contains("Could not load partner setting: Bad", aSaid)
+            Assert.Contains("Invalid delimiter setting:", aSaid)
+            Assert.Contains("Trading partner profile Default settings are saved.", aSaid)
+            Assert.Equal("ISA*00", File.ReadAllText(sBad))
+            CPartner.Read(oEdi, "Default", sError)
+            Assert.Equal(ControlChars.Cr, oEdi.cSe)
         Finally
             File.WriteAllText(sProfile, sBefore)
+            File.Delete(sBad)
         End Try
     End Sub
 

@@ -51,6 +51,15 @@ Public Class OpenFileTests
             Assert.Equal(Drawing.Color.Empty, ndRef.DnodeSchema.BackColor)
             Assert.NotEqual(Drawing.Color.Empty, ndClaim.DnodeSchema.BackColor)
 
+            ' Show Mapped Doc checks the document nodes of the selected schema node, and only those.
+            oDoc.tvS.SelectedNode = ndRef.DnodeSchema
+            oDoc.mnuTvsShowMappedDoc.PerformClick()
+            Assert.True(ndRef.Checked)
+            oDoc.tvS.SelectedNode = ndClaim.DnodeSchema
+            oDoc.mnuTvsShowMappedDoc.PerformClick()
+            Assert.False(ndRef.Checked)
+            Assert.True(ndClaim.Checked)
+
             Assert.StartsWith("  Interchange [Loop 0001 Interchange]" & vbCrLf & "    ISA [ISA Interchange Control Header]", oDoc.PrintDocument)
 
             Dim sBefore As String = File.ReadAllText(sFile)
@@ -134,6 +143,19 @@ Public Class OpenFileTests
         Finally
             Ui.Close(fMain)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub ClearingAValueMarksTheDocumentChanged()
+        WithClaim(Sub(oDoc, sFile)
+            Dim ndValue As TreeNode = Ui.Find(oDoc.tvD.Nodes(0), "REF").Nodes(1)
+            Run(oDoc, ndValue, USER_OP.OP_EDIT)
+            Dim fiEdit As Reflection.FieldInfo = GetType(TreeView).GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).First(Function(fi) GetType(TextBox).IsAssignableFrom(fi.FieldType))
+            CType(fiEdit.GetValue(oDoc.tvD), TextBox).Text = ""
+            Assert.Equal({"Set value to empty string ?"}, Ui.Answer(Sub() ndValue.EndEdit(False), DialogResult.Yes))
+            Assert.Equal("", ndValue.Text)
+            Assert.EndsWith("*", oDoc.Text)
+        End Sub)
     End Sub
 
     <Fact>
