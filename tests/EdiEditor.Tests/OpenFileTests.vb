@@ -91,6 +91,51 @@ Public Class OpenFileTests
         End Sub)
     End Sub
 
+    <Fact>
+    Public Sub PrintFromThePreviewPrintsTheTextWithinThePages()
+        WithClaim(Sub(oDoc, sFile)
+            ' A value longer than a page: its line wraps within the margins and is cut at the page's end.
+            Ui.Find(oDoc.tvD.Nodes(0), "REF").Nodes(1).Text = New String("X"c, 20000)
+            Dim fMain As FMain = CType(oDoc.MdiParent, FMain)
+            Dim oPrint As Drawing.Printing.PrintDocument = CType(GetType(FMain).GetProperty("moPrintDocument", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(fMain), Drawing.Printing.PrintDocument)
+            Dim nPages As Integer
+            ' Ends a print that would not end by itself.
+            AddHandler oPrint.PrintPage, Sub(sender, e)
+                                             nPages += 1
+                                             If nPages >= 20 Then e.HasMorePages = False
+                                         End Sub
+            Dim aPages() As Drawing.Printing.PreviewPageInfo = Nothing
+            Ui.Answer(Sub() fMain.mnuFilePrintPreview.PerformClick(),
+                      CType(Sub(f As Form)
+                                Dim dtEnd As Date = Now.AddSeconds(5)
+                                Do Until nPages > 0 OrElse Now > dtEnd
+                                    Application.DoEvents()
+                                Loop
+                                ' As the preview's Print button prints the document.
+                                Dim oCapture As New Drawing.Printing.PreviewPrintController
+                                oPrint.PrintController = oCapture
+                                nPages = 0
+                                oPrint.Print()
+                                aPages = oCapture.GetPreviewPageInfo()
+                                f.Close()
+                            End Sub, Action(Of Form)))
+            ' Every page has text, and none of it lies in the right margin.
+            Assert.InRange(aPages.Length, 2, 10)
+            For Each oPage As Drawing.Printing.PreviewPageInfo In aPages
+                Dim bmp As Drawing.Bitmap = CType(oPage.Image, Drawing.Bitmap)
+                Dim nRight As Integer = bmp.Width - oPrint.DefaultPageSettings.Margins.Right
+                Dim aDark As New List(Of Integer)
+                For x As Integer = 0 To bmp.Width - 1 Step 2
+                    For y As Integer = 0 To bmp.Height - 1 Step 2
+                        If bmp.GetPixel(x, y).GetBrightness() < 0.5 Then aDark.Add(x)
+                    Next
+                Next
+                Assert.NotEmpty(aDark)
+                Assert.True(aDark.Max() < nRight)
+            Next
+        End Sub)
+    End Sub
+
     <Theory>
     <InlineData("BHT*0019*00*0123*20261216*1200*CH~", "XYZ*1", "Segment 5 (XYZ*1) does not fit the schema.", "Transaction Set")>
     <InlineData("N3*9 HARBOR RD~", "N3*9 HARBOR RD*SUITE 2*ROOM 3", "Segment 26 (N3*9 HARBOR RD*SUITE 2*ROOM 3) has more elements than its schema has DEs.", "Billing Provider Name")>
