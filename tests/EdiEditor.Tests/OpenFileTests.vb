@@ -225,7 +225,14 @@ Public Class OpenFileTests
         WithClaim(Sub(oDoc, sFile)
             Dim ndRoot As TreeNode = oDoc.tvD.Nodes(0)
             Dim ndHls As clsNodeD = Ui.Find(ndRoot, "Hierarchical Levels")
-            Run(oDoc, ndHls.Nodes(1), USER_OP.OP_DELETE)
+            ' Delete's shortcut is Ctrl+D, taken as the tree takes a key press; Ctrl+A, the usual
+            ' select-all, deletes nothing.
+            oDoc.tvD.SelectedNode = ndHls.Nodes(1)
+            Dim miKey As Reflection.MethodInfo = GetType(Control).GetMethod("ProcessCmdKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim m As Message = Message.Create(oDoc.tvD.Handle, &H100, IntPtr.Zero, IntPtr.Zero) ' WM_KEYDOWN
+            Assert.False(CBool(miKey.Invoke(oDoc.tvD, New Object() {m, Keys.Control Or Keys.A})))
+            Assert.Equal(4, ndHls.Nodes.Count)
+            Assert.True(CBool(miKey.Invoke(oDoc.tvD, New Object() {m, Keys.Control Or Keys.D})))
             Run(oDoc, ndRoot, USER_OP.OP_VALIDATE)
             Assert.Equal({"HL*1**20*1", "HL*2**20*1", "HL*3*2*22*0"}, ndHls.Nodes.Cast(Of TreeNode).Select(Function(n) Ui.Segment(n.FirstNode)))
             Run(oDoc, ndRoot, USER_OP.OP_FILE_SAVE)
