@@ -775,7 +775,7 @@ Public Class clsNodeS
     '*************** New node string formatter ***************
     Private Function LoopStart() As String
         Dim sNew As String = "A??*LS*" & msLoopName & "*" & mnRepeatMax.ToString & "*" & msKey & "*" & msDescription
-        ' A loop read with the seventh field, the key DE position, has its key segment position set to 1.
+        ' A loop read with the seventh field, the key DE position, has its key segment position 1.
         If mnKeySegmentPos > 0 Then
             sNew &= "*" & mnKeyDEPos.ToString
         End If

@@ -164,8 +164,8 @@ Public Class FEdiSettings
     ''' <summary>
     ''' Parses a separator typed into a text box. Text of two or more characters, or none, is read as
     ''' "CR", "LF" (in any case) or a decimal character code below 128. Any other such text shows an
-    ''' error and falls back to CR. A single character is taken as it is, so "9" means the digit nine, not
-    ''' code 9.
+    ''' error and falls back to CR. A single character is taken as it is, so "9" means the digit
+    ''' nine, not code 9.
     ''' </summary>
     Private Function String2C(ByVal sValue As String) As Char
         Dim cRet As Char = "?"c
