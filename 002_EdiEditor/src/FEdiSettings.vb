@@ -1,5 +1,5 @@
-Imports Calvirix.Edi.BinFile.CUtil
-Imports Calvirix.LicFile
+Imports EdiEditor.CUtil
+Imports Calvirix.Util.LicFile
 Imports Calvirix.Edi.BinFile
 ''' <summary>
 ''' Settings dialog for the user's own interchange address and for each trading partner's envelope.

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Microsoft.VisualBasic
 Imports Calvirix.Edi.BinFile
-Imports LicFile
+Imports Calvirix.Util.LicFile
 
 Public Class FExportDelimitedTextFile
     Public ndRoot As clsNodeD
