@@ -1,7 +1,5 @@
 ''' <summary>
-''' Node, usage and data type codes shared by the schema and document trees. Several names stand
-''' for one value: the first name is the one clsNodeS sets, the others are the names the older
-''' code uses for it.
+''' Node, usage and data type codes shared by the schema and document trees.
 ''' </summary>
 Public Module modDef
 
@@ -11,11 +9,6 @@ Public Module modDef
         System
         Segment
         DE
-        Branch = System
-        DNLoop = System
-        [Loop] = System
-        DNSegment = Segment
-        Repeat = DE
     End Enum
 
     Public Enum SDNodeSystem
@@ -26,16 +19,6 @@ Public Module modDef
         ESS
         HasSystem
         IsTl
-        IsSystem = Unknown
-        SysType_DocRoot = LS
-        Group = LS
-        HL = HLS
-        IsHl = HLS
-        SysType_LoopRepeated = HLS
-        [Loop] = ELS
-        SysType_OneOfLoop = ELS
-        Segment = ESS
-        SysType_LoopSingle = ESS
     End Enum
 
     Public Enum SDNodeLs
@@ -47,11 +30,6 @@ Public Module modDef
         IsHeaderDetail
         IsHLS
         IsTLS
-        SDSNothing = None
-        Transmission = ISA
-        GrpFuns = GS
-        Detail = ST
-        Undefinded = Regular
     End Enum
 
     Public Enum Usage
@@ -60,9 +38,6 @@ Public Module modDef
         IsOptional
         Relational
         NotUsed
-        usr_R = Required
-        Mandatory = Required
-        usr_X = Relational
     End Enum
 
     Public Enum EdiDataType

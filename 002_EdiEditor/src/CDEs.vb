@@ -18,11 +18,11 @@ Friend Class CDEs
         Dim des As clsNodeD
         ndS = ndD.DnodeSchema
         ndS = CType(ndS.FirstNode, clsNodeS)
-        ' One empty DE is added per schema child in schema order, except usage usr_X. Skipped
+        ' One empty DE is added per schema child in schema order, except usage Relational. Skipped
         ' children shift later positions, so a DE's position can differ from its schema position.
         Do While Not ndS Is Nothing
             ' 4/26/2007, for heir edi, allow if DE use=R (required) only
-            If ndS.Usage <> Calvirix.Edi.BinFile.Usage.usr_X Then
+            If ndS.Usage <> Calvirix.Edi.BinFile.Usage.Relational Then
                 des = New clsNodeD(ndS, "")
                 ndD.Nodes.Add(des)
             End If

@@ -13,7 +13,7 @@ Friend Class CDTree
     Public Shared Sub Build(ByVal ndRootD As clsNodeD, ByVal oEDI As CEdiParam)
         BuildTree(ndRootD, oEDI)
 
-        If ndRootD.DNodeType = SDNode.Branch AndAlso ndRootD.DNodeSysType = SDNodeSystem.SysType_DocRoot Then
+        If ndRootD.DNodeType = SDNode.System AndAlso ndRootD.DNodeSysType = SDNodeSystem.LS Then
             If ndRootD.FirstNode Is Nothing Then
                 CUtil.gfSystemError("clsTreeDNewTree.Build ndRootD.child is nothing")
             ElseIf ndRootD.FirstNode.Nodes.Count = 0 Then
@@ -64,16 +64,16 @@ Friend Class CDTree
                             CPartner.SE(oEDI, saDE)
                             ExpandSegmentNode(ndCD, saDE)
                         Case Else
-                            If ndCS.Usage = Usage.usr_R Then
+                            If ndCS.Usage = Usage.Required Then
                                 CDEs.AddDEs(ndCD)
                             Else
                                 ' Optional segment. Do not include DEs.
                                 ndCD.IsNullNode = True
                             End If
                     End Select
-                Case SDNode.Branch
+                Case SDNode.System
                     Select Case ndCS.SnodeSystemType
-                        Case SDNodeSystem.SysType_DocRoot
+                        Case SDNodeSystem.LS
                             ndCD = New clsNodeD(ndCS, ndCS.Description)
                             ' Optional doc-root branches and every loop type become null
                             ' placeholders with no children. Users fill them in later.
@@ -82,7 +82,7 @@ Friend Class CDTree
                             Else
                                 ndCD.IsNullNode = True
                             End If
-                        Case SDNodeSystem.SysType_LoopRepeated, SDNodeSystem.SysType_LoopSingle, SDNodeSystem.SysType_OneOfLoop
+                        Case SDNodeSystem.HLS, SDNodeSystem.ESS, SDNodeSystem.ELS
                             ndCD = New clsNodeD(ndCS, ndCS.Description)
                             ndCD.IsNullNode = True
                         Case Else

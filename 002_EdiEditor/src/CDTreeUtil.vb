@@ -16,7 +16,7 @@ Public Class CDTreeUtil
         Dim ndIsa As clsNodeD
 
         For Each ndIsa In ndRoot.Nodes
-            If ndIsa.DNodeType = SDNode.Branch AndAlso ndIsa.DNodeSysType = SDNodeSystem.SysType_DocRoot AndAlso ndIsa.DNodeLsType = SDNodeLs.ISA Then
+            If ndIsa.DNodeType = SDNode.System AndAlso ndIsa.DNodeSysType = SDNodeSystem.LS AndAlso ndIsa.DNodeLsType = SDNodeLs.ISA Then
                 lfUpdateISA(ndIsa, nIsaControlNoStart, nGsControlNoStart, nGsDelta, nStControlNoStart, nStDelta)
                 nIsaControlNoStart += nIsaDelta
             End If
@@ -57,7 +57,7 @@ Public Class CDTreeUtil
         Do While Not ndGS Is Nothing
             ' Loop1.  One GS
             ' This should be GS
-            If ndGS.DNodeType = SDNode.Branch AndAlso ndGS.DNodeSysType = SDNodeSystem.SysType_DocRoot AndAlso ndGS.DNodeLsType = SDNodeLs.GS Then
+            If ndGS.DNodeType = SDNode.System AndAlso ndGS.DNodeSysType = SDNodeSystem.LS AndAlso ndGS.DNodeLsType = SDNodeLs.GS Then
                 lfUpdateGS(ndGS, nGsControlNo, nStControlNoStart, nStDelta)
             ElseIf ndGS.DNodeType = SDNode.Segment AndAlso ndGS.DnodeValue = "IEA" Then
                 Exit Do
@@ -103,7 +103,7 @@ Public Class CDTreeUtil
         nStControlNo = nStControlNoStart
         ndST = CType(ndRoot.FirstNode.NextNode, clsNodeD)
         Do While Not ndST Is Nothing
-            If ndST.DNodeType = SDNode.Branch AndAlso ndST.DNodeSysType = SDNodeSystem.SysType_DocRoot AndAlso ndST.DNodeLsType = SDNodeLs.ST Then
+            If ndST.DNodeType = SDNode.System AndAlso ndST.DNodeSysType = SDNodeSystem.LS AndAlso ndST.DNodeLsType = SDNodeLs.ST Then
                 lfUpdateST(ndST, nStControlNo)
             ElseIf ndST.DNodeType = SDNode.Segment AndAlso ndST.DnodeValue = "GE" Then
                 Exit Do
@@ -177,7 +177,7 @@ Public Class CDTreeUtil
             Select Case nd.DNodeType
                 Case SDNode.Segment
                     If nd.Nodes.Count > 0 Then n += 1
-                Case SDNode.Branch
+                Case SDNode.System
                     n += GetTotalSegmentCount(nd)
             End Select
         Next nd

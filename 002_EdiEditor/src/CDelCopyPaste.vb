@@ -17,19 +17,19 @@ Friend Class CDelCopyPaste
 
     Public Function CanEdit(ByVal ndDoc As clsNodeD) As Boolean
         Dim bRt As Boolean = False
-        If ndDoc.DNodeType = SDNode.Repeat Then
+        If ndDoc.DNodeType = SDNode.DE Then
             bRt = True
         End If
         Return bRt
     End Function
     ''' <summary>
-    ''' Only system segments that have a list type other than SDSNothing may be cut or copied.
+    ''' Only system segments that have a list type other than None may be cut or copied.
     ''' </summary>
     Public Function CanCC(ByVal ndD As clsNodeD) As Boolean
         Dim bRt As Boolean = False
         If ndD.DnodeSchema.SnodeType = SDNode.Segment AndAlso _
-            ndD.DnodeSchema.SnodeSystemType = SDNodeSystem.IsSystem AndAlso _
-                ndD.DNodeLsType <> SDNodeLs.SDSNothing Then
+            ndD.DnodeSchema.SnodeSystemType = SDNodeSystem.Unknown AndAlso _
+                ndD.DNodeLsType <> SDNodeLs.None Then
             bRt = True
         End If
         Return bRt
@@ -67,7 +67,7 @@ Friend Class CDelCopyPaste
         Dim nd As clsNodeS = ndD.DnodeSchema
         Dim bRt As Boolean = False
         Select Case ndD.DNodeType
-            Case SDNode.Loop
+            Case SDNode.System
                 If nd.LoopRequired = False Then
                     bRt = True
                 Else 'required
@@ -76,11 +76,11 @@ Friend Class CDelCopyPaste
                         bRt = True
                     End If
                 End If
-            Case SDNode.Repeat
-                'Can not delete REPEAT node.
+            Case SDNode.DE
+                'Can not delete a DE node.
             Case SDNode.Segment
                 Select Case ndD.DNodeSysType
-                    Case SDNodeSystem.IsSystem
+                    Case SDNodeSystem.Unknown
                         Select Case ndD.DNodeLsType
                             Case SDNodeLs.IsHeaderDetail
                                 If ndD.Parent.Nodes.Count > 1 Then 'heading has only one
@@ -96,13 +96,13 @@ Friend Class CDelCopyPaste
                                 Else
                                     bRt = False
                                 End If
-                            Case SDNodeLs.SDSNothing
+                            Case SDNodeLs.None
                                 Dim p As clsNodeD = CType(ndD.Parent, clsNodeD)
 
                                 ' Children of a system or HL segment can always be deleted.
                                 If p.DNodeType = SDNode.Segment AndAlso _
                                     (p.DNodeSysType = SDNodeSystem.HasSystem Or _
-                                         p.DNodeSysType = SDNodeSystem.IsHl) _
+                                         p.DNodeSysType = SDNodeSystem.HLS) _
                                 Then
                                     'this is under system elements
                                     bRt = True
@@ -114,7 +114,7 @@ Friend Class CDelCopyPaste
                                     End If
                                 End If
                         End Select
-                    Case SDNodeSystem.HasSystem, SDNodeSystem.IsHl, SDNodeSystem.IsTl
+                    Case SDNodeSystem.HasSystem, SDNodeSystem.HLS, SDNodeSystem.IsTl
                         ' Container segments can be deleted only while GetNodeCount(False)
                         ' reports zero.
                         If ndD.GetNodeCount(False) = 0 Then
@@ -123,8 +123,6 @@ Friend Class CDelCopyPaste
                             bRt = False
                         End If
                 End Select
-            Case SDNode.DE
-                'never should come here
         End Select
 
         Return bRt

@@ -30,7 +30,7 @@ Friend Class CFreeForm
         Select Case nd.DNodeType
             Case SDNode.Root
                 bCanInsertChild = True
-            Case SDNode.Branch
+            Case SDNode.System
                 bCanInsertSibling = True
             Case SDNode.Segment
                 bCanInsertSibling = Not nd.IsControlSegment
@@ -66,7 +66,7 @@ Friend Class CFreeForm
 
         If nd.DNodeType = SDNode.Segment Then
             bAllowCC = Not nd.IsControlSegment
-        ElseIf nd.DNodeType = SDNode.Branch AndAlso nd.DNodeSysType = SDNodeSystem.SysType_DocRoot AndAlso nd.DNodeLsType <> SDNodeLs.None Then
+        ElseIf nd.DNodeType = SDNode.System AndAlso nd.DNodeSysType = SDNodeSystem.LS AndAlso nd.DNodeLsType <> SDNodeLs.None Then
             bAllowCC = True
         End If
 
@@ -213,7 +213,7 @@ Friend Class CFreeForm
 
         'NOTE:NEVER USE DS clone.  new data set and we could DIG the VALUE!!!!
         Select Case ndD.DNodeType
-            Case SDNode.Branch
+            Case SDNode.System
                 ndNew = New clsNodeD(ndS, ndS.Description)
                 ndParent.Nodes.Insert(idx, ndNew)
                 CDTree.Build(ndNew, moEDI)
@@ -292,7 +292,7 @@ Friend Class CFreeForm
 
         ' Root nodes are never removed.
         Select Case ndSelect.DNodeType
-            Case SDNode.Branch, SDNode.Segment, SDNode.DE
+            Case SDNode.System, SDNode.Segment, SDNode.DE
                 ndSelect.Remove()
         End Select
     End Sub

@@ -13,54 +13,54 @@ Class CInsert
     bCanInsertSibling = False
     Dim ndS As clsNodeS = ndD.DnodeSchema
     Select Case ndD.DNodeType
-      Case SDNode.DNSegment
+      Case SDNode.Segment
         Dim ndParent As clsNodeD = ndD.Parent
-        ' A segment gets a sibling only inside a loop that is not of Segment system type, and only
+        ' A segment gets a sibling only inside a loop that is not of ESS system type, and only
         ' while its repeat count is below the schema's RepeatMax.
-        If ndParent.Dnodetype = SDNode.DNLoop Then
-          If ndParent.DNodeSysType <> SDNodeSystem.Segment Then
+        If ndParent.Dnodetype = SDNode.System Then
+          If ndParent.DNodeSysType <> SDNodeSystem.ESS Then
             If ndD.RepeatCount < ndS.RepeatMax Then
               bCanInsertSibling = True
             End If
           End If
         End If
-      Case SDNode.DNLoop
+      Case SDNode.System
         Select Case ndD.DNodeSysType
-          Case SDNodeSystem.Group
+          Case SDNodeSystem.LS
             Select Case ndD.DNodeLsType
-              ' These group loops allow a sibling without a repeat check here; AddSiblingLoop
+              ' These envelope loops allow a sibling without a repeat check here; AddSiblingLoop
               ' applies the RepeatMax limit when inserting.
-              Case SDNodeLs.Transmission, SDNodeLs.GrpFuns, SDNodeLs.Detail
+              Case SDNodeLs.ISA, SDNodeLs.GS, SDNodeLs.ST
                 bCanInsertSibling = True
-              ' An undefined group loop gets a sibling only when its parent is also a Group loop
+              ' A regular loop gets a sibling only when its parent is also an LS loop
               ' and the repeat limit is not reached.
-              Case SDNodeLs.Undefinded
+              Case SDNodeLs.Regular
                 Dim ndParent As clsNodeD
                 ndParent = ndD.Parent
-                If ndParent.Dnodetype = SDNode.DNLoop Then
-                  If ndParent.DNodeSysType = SDNodeSystem.Group Then
+                If ndParent.Dnodetype = SDNode.System Then
+                  If ndParent.DNodeSysType = SDNodeSystem.LS Then
                     If ndD.RepeatCount < ndS.RepeatMax Then
                       bCanInsertSibling = True
                     End If
                   End If
                 End If
             End Select
-          ' HL, Loop and Segment loops take children and never siblings.
-          Case SDNodeSystem.HL
+          ' HLS, ELS and ESS loops take children and never siblings.
+          Case SDNodeSystem.HLS
             bCanInsertChild = True
-          Case SDNodeSystem.Loop
+          Case SDNodeSystem.ELS
             bCanInsertChild = True
-          Case SDNodeSystem.Segment
+          Case SDNodeSystem.ESS
             bCanInsertChild = True
         End Select
     End Select
   End Sub
 
   Shared Sub AddChild(ByVal ndAnchor As clsNodeD)
-    If ndAnchor.DNodeType = SDNode.DNLoop Then
-      If ndAnchor.DNodeSysType = SDNodeSystem.HL _
-      Or ndAnchor.DNodeSysType = SDNodeSystem.Loop _
-      Or ndAnchor.DNodeSysType = SDNodeSystem.Segment Then
+    If ndAnchor.DNodeType = SDNode.System Then
+      If ndAnchor.DNodeSysType = SDNodeSystem.HLS _
+      Or ndAnchor.DNodeSysType = SDNodeSystem.ELS _
+      Or ndAnchor.DNodeSysType = SDNodeSystem.ESS Then
         '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         ' Invoke dialog to select child type
         '
@@ -81,11 +81,11 @@ Class CInsert
           ndTmp = ndAnchor.DnodeSchema
           ndTmp = ndTmp.Nodes(dlg.nSelected)
           Select Case ndAnchor.DNodeSysType
-            Case SDNodeSystem.HL
+            Case SDNodeSystem.HLS
               CDEqvHL.NewHL(ndAnchor, ndTmp)
-            Case SDNodeSystem.Loop
+            Case SDNodeSystem.ELS
               CDEqvLoop.NewChild(ndAnchor, ndTmp)
-            Case SDNodeSystem.Segment
+            Case SDNodeSystem.ESS
               CDEqvSegment.NewChild(ndAnchor, ndTmp)
           End Select
         End If
@@ -96,34 +96,34 @@ Class CInsert
 
   Shared Sub AddSibling(ByVal ndAnchor As clsNodeD, ByVal bBefore As Boolean)
     Select Case ndAnchor.DNodeType
-      Case SDNode.DNSegment
+      Case SDNode.Segment
         ' Control segments never get siblings.
         If ndAnchor.IsControlSegment Then
           gfInfo("Add sibling node is not allow for this segment.")
         Else
           Dim ndParent As clsNodeD
           ndParent = ndAnchor.Parent
-          ' Segments under a Segment-type loop are added through AddChild instead.
-          If ndParent.DNodeType = SDNode.DNLoop _
-          AndAlso ndParent.DNodeSysType = SDNodeSystem.Segment Then
+          ' Segments under an ESS loop are added through AddChild instead.
+          If ndParent.DNodeType = SDNode.System _
+          AndAlso ndParent.DNodeSysType = SDNodeSystem.ESS Then
             gfInfo("Can not insert sibling.  Use insert new child instead")
           Else
             AddSiblingSegment(ndAnchor, bBefore)
           End If
         End If
-      Case SDNode.DNLoop
+      Case SDNode.System
         Dim sBefAft As String = IIf(bBefore, "BEFORE", "AFTER")
         Dim sMsg As String
         ' Stays "?" when the loop type matches no case below.
         sMsg = "?"
         Select Case ndAnchor.DNodeLsType
-          Case SDNodeLs.Undefinded
+          Case SDNodeLs.Regular
             sMsg = ndAnchor.DnodeSchema.Description
-          Case SDNodeLs.Transmission
+          Case SDNodeLs.ISA
             sMsg = "Transmission"
-          Case SDNodeLs.GrpFuns
+          Case SDNodeLs.GS
             sMsg = "Functional Group"
-          Case SDNodeLs.Detail
+          Case SDNodeLs.ST
             sMsg = "Transaction"
         End Select
         sMsg = "You are about to insert a new " & sMsg & " " & sBefAft & " " _

@@ -5,17 +5,17 @@ Imports Calvirix.Edi.BinFile
 ''' </summary>
 Public Class CNullNode
   ''' <summary>
-  ''' Only segments and group loops of undefined or detail type can be expanded.
+  ''' Only segments and LS loops of regular or ST type can be expanded.
   ''' </summary>
   Shared Function CanExpandNull(ByVal ndDoc As clsNodeD) As Boolean
     Dim bCanExpand As Boolean = False
     Select Case ndDoc.DNodeType
-      Case SDNode.DNSegment
+      Case SDNode.Segment
         bCanExpand = True
-      Case SDNode.DNLoop
-        If ndDoc.DNodeSysType = SDNodeSystem.Group Then
-          If ndDoc.DNodeLsType = SDNodeLs.Undefinded _
-          Or ndDoc.DNodeLsType = SDNodeLs.Detail Then
+      Case SDNode.System
+        If ndDoc.DNodeSysType = SDNodeSystem.LS Then
+          If ndDoc.DNodeLsType = SDNodeLs.Regular _
+          Or ndDoc.DNodeLsType = SDNodeLs.ST Then
             bCanExpand = True
           End If
         End If
@@ -34,11 +34,11 @@ Public Class CNullNode
 
   Private Shared Sub ShowNullNodes(ByVal ndRootDoc As clsNodeD)
     Select Case ndRootDoc.DNodeType
-      Case SDNode.DNSegment
+      Case SDNode.Segment
         DeShow(ndRootDoc)
         Return
 
-      Case SDNode.DNLoop
+      Case SDNode.System
         Dim ndS As clsNodeS
         ndS = ndRootDoc.Dnodeschema.FirstNode
         ' For each schema child with no matching document child, a placeholder is inserted right
@@ -84,10 +84,10 @@ Public Class CNullNode
 
   Private Shared Sub HideNullNodes(ByVal ndRootDoc As clsNodeD)
     Select Case ndRootDoc.DNodeType
-      Case SDNode.DNSegment
+      Case SDNode.Segment
         DeHide(ndRootDoc)
         Return
-      Case SDNode.DNLoop
+      Case SDNode.System
         Dim ndD As clsNodeD
         ndD = ndRootDoc.FirstNode
         Do Until ndD Is Nothing
@@ -111,18 +111,18 @@ Public Class CNullNode
     ' A node with no children counts as having no null nodes, so toggling shows them.
     If ndRootDoc.Nodes.Count > 0 Then
       Select Case ndRootDoc.DNodeType
-        Case SDNode.DNSegment
+        Case SDNode.Segment
           Dim ndDDe As clsNodeD
           ' For a segment, only the last element is checked; an empty optional trailing element
           ' means null elements are shown.
           ndDDe = ndRootDoc.LastNode
-          If ndDDe.DnodeSchema.Usage <> Usage.Mandatory Then
+          If ndDDe.DnodeSchema.Usage <> Usage.Required Then
             If ndDDe.DnodeValue Is Nothing _
             OrElse ndDDe.DnodeValue.Length = 0 Then
               bHasNullNode = True
             End If
           End If
-        Case SDNode.DNLoop
+        Case SDNode.System
           Dim ndD As clsNodeD
           ndD = ndRootDoc.FirstNode
           Do Until ndD Is Nothing
@@ -163,7 +163,7 @@ Public Class CNullNode
     ndD = ndSegment.LastNode
     Do Until ndD Is Nothing
 
-      If ndD.DnodeSchema.Usage = Usage.Mandatory Then
+      If ndD.DnodeSchema.Usage = Usage.Required Then
         Exit Do
       End If
 
@@ -187,9 +187,9 @@ Public Class CNullNode
     Dim ndD As clsNodeD
     ' Only segment and loop schema nodes are valid; any other type throws.
     Select Case ndS.SnodeType
-      Case SDNode.DNSegment
+      Case SDNode.Segment
         ndD = New clsNodeD(ndS, ndS.NodeId)
-      Case SDNode.DNLoop
+      Case SDNode.System
         ndD = New clsNodeD(ndS, ndS.Description)
       Case Else
         Throw New AppIllogicEx("Invalid node type:" & ndS.ToString)
