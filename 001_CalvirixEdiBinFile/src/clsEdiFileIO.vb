@@ -53,12 +53,12 @@ Public Class clsEdiFileIO
          If sSegment Is Nothing Then Exit Do
          If sSegment.Length > 0 Then
             For i = 0 To sSegment.Length - 1
-               If Not Char.IsWhiteSpace(sSegment.Chars(i)) Then GoTo NOw_HAVE_SEGMENT
+               If Not Char.IsWhiteSpace(sSegment.Chars(i)) Then GoTo NOW_HAVE_SEGMENT
             Next i
          End If
       Loop
 
-NOw_HAVE_SEGMENT:
+NOW_HAVE_SEGMENT:
       Return sSegment
    End Function
 

@@ -17,7 +17,7 @@ Class CInsert
         Dim ndParent As clsNodeD = ndD.Parent
         ' A segment gets a sibling only inside a loop that is not of ESS system type, and only
         ' while its repeat count is below the schema's RepeatMax.
-        If ndParent.Dnodetype = SDNode.System Then
+        If ndParent.DNodeType = SDNode.System Then
           If ndParent.DNodeSysType <> SDNodeSystem.ESS Then
             If ndD.RepeatCount < ndS.RepeatMax Then
               bCanInsertSibling = True
@@ -37,7 +37,7 @@ Class CInsert
               Case SDNodeLs.Regular
                 Dim ndParent As clsNodeD
                 ndParent = ndD.Parent
-                If ndParent.Dnodetype = SDNode.System Then
+                If ndParent.DNodeType = SDNode.System Then
                   If ndParent.DNodeSysType = SDNodeSystem.LS Then
                     If ndD.RepeatCount < ndS.RepeatMax Then
                       bCanInsertSibling = True
@@ -170,7 +170,7 @@ Class CInsert
 
   Private Shared Sub AddSiblingLoop(ByVal ndAnchor As clsNodeD, ByVal bBefore As Boolean, ByVal oEDI As CEdiParam)
     Dim ndS As clsNodeS
-    ndS = ndAnchor.Dnodeschema
+    ndS = ndAnchor.DnodeSchema
     ' Same repeat limit as for segments.
     If ndAnchor.RepeatCount >= ndS.RepeatMax Then
       gfInfo("The maximum repeat count " & ndS.RepeatMax _

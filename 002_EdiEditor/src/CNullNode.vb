@@ -40,7 +40,7 @@ Public Class CNullNode
 
       Case SDNode.System
         Dim ndS As clsNodeS
-        ndS = ndRootDoc.Dnodeschema.FirstNode
+        ndS = ndRootDoc.DnodeSchema.FirstNode
         ' For each schema child with no matching document child, a placeholder is inserted right
         ' after the document node of the preceding schema sibling, or first when there is none.
         Do While ndS Is Nothing = False
@@ -52,7 +52,7 @@ Public Class CNullNode
           Dim ndD As clsNodeD
           ndD = ndRootDoc.FirstNode
           Do While ndD Is Nothing = False
-            If ndD.Dnodeschema Is ndS Then
+            If ndD.DnodeSchema Is ndS Then
               bExist = True
               Exit Do
             Else

@@ -14,7 +14,7 @@ Public Class CPartner
 
     End Sub
 
-#Region "ParnerFile"
+#Region "PartnerFile"
     ' 取出partners清單
     Public Shared Function GetAll() As ArrayList
         Dim oList As New ArrayList()

@@ -22,7 +22,7 @@ Partial Class FAbout
         Me.llWeb = New System.Windows.Forms.LinkLabel()
         Me.cmdOK = New System.Windows.Forms.Button()
         Me.lblLicense = New System.Windows.Forms.Label()
-        Me.lblLicLable = New System.Windows.Forms.Label()
+        Me.lblLicLabel = New System.Windows.Forms.Label()
         Me.lblCompany = New System.Windows.Forms.Label()
         Me.lblTitle = New System.Windows.Forms.Label()
         Me.lblVersion = New System.Windows.Forms.Label()
@@ -67,18 +67,18 @@ Partial Class FAbout
         Me.lblLicense.Size = New System.Drawing.Size(447, 60)
         Me.lblLicense.TabIndex = 17
         '
-        'lblLicLable
+        'lblLicLabel
         '
-        Me.lblLicLable.BackColor = System.Drawing.SystemColors.Control
-        Me.lblLicLable.Cursor = System.Windows.Forms.Cursors.Default
-        Me.lblLicLable.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblLicLable.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.lblLicLable.Location = New System.Drawing.Point(24, 95)
-        Me.lblLicLable.Name = "lblLicLable"
-        Me.lblLicLable.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.lblLicLable.Size = New System.Drawing.Size(261, 17)
-        Me.lblLicLable.TabIndex = 16
-        Me.lblLicLable.Text = "This software is licensed to:"
+        Me.lblLicLabel.BackColor = System.Drawing.SystemColors.Control
+        Me.lblLicLabel.Cursor = System.Windows.Forms.Cursors.Default
+        Me.lblLicLabel.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLicLabel.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.lblLicLabel.Location = New System.Drawing.Point(24, 95)
+        Me.lblLicLabel.Name = "lblLicLabel"
+        Me.lblLicLabel.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.lblLicLabel.Size = New System.Drawing.Size(261, 17)
+        Me.lblLicLabel.TabIndex = 16
+        Me.lblLicLabel.Text = "This software is licensed to:"
         '
         'lblCompany
         '
@@ -129,7 +129,7 @@ Partial Class FAbout
         Me.Controls.Add(Me.llWeb)
         Me.Controls.Add(Me.cmdOK)
         Me.Controls.Add(Me.lblLicense)
-        Me.Controls.Add(Me.lblLicLable)
+        Me.Controls.Add(Me.lblLicLabel)
         Me.Controls.Add(Me.lblCompany)
         Me.Controls.Add(Me.lblTitle)
         Me.Controls.Add(Me.lblVersion)
@@ -147,7 +147,7 @@ Partial Class FAbout
     Friend WithEvents llWeb As System.Windows.Forms.LinkLabel
     Public WithEvents cmdOK As System.Windows.Forms.Button
     Public WithEvents lblLicense As System.Windows.Forms.Label
-    Public WithEvents lblLicLable As System.Windows.Forms.Label
+    Public WithEvents lblLicLabel As System.Windows.Forms.Label
     Public WithEvents lblCompany As System.Windows.Forms.Label
     Public WithEvents lblTitle As System.Windows.Forms.Label
     Public WithEvents lblVersion As System.Windows.Forms.Label

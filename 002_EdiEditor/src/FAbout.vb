@@ -20,7 +20,7 @@ Public Class FAbout
         ' gray license label.
         lblCompany.BackColor = Me.BackColor
         lblLicense.BackColor = Me.BackColor
-        lblLicLable.BackColor = Me.BackColor
+        lblLicLabel.BackColor = Me.BackColor
         lblTitle.BackColor = Me.BackColor
         lblVersion.BackColor = Me.BackColor
     End Sub

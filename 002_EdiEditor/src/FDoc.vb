@@ -559,7 +559,7 @@ Public Class FDoc
                     ndD.ExpandAll()
                     tvD.EndUpdate()
 
-                Case USER_OP.OP_COLLAPLSE_ALL
+                Case USER_OP.OP_COLLAPSE_ALL
                     tvD.BeginUpdate()
                     ndD.Collapse(False)
                     tvD.EndUpdate()

@@ -41,7 +41,7 @@ Partial Class FEdiSettings
         Me.Label15 = New System.Windows.Forms.Label
         Me.txtDeSeparator = New System.Windows.Forms.TextBox
         Me.Label14 = New System.Windows.Forms.Label
-        Me.txtSubElementSeparater = New System.Windows.Forms.TextBox
+        Me.txtSubElementSeparator = New System.Windows.Forms.TextBox
         Me.Label13 = New System.Windows.Forms.Label
         Me.txtTestProduction = New System.Windows.Forms.TextBox
         Me.Label12 = New System.Windows.Forms.Label
@@ -252,7 +252,7 @@ Partial Class FEdiSettings
         Me.gbInterchange.Controls.Add(Me.Label15)
         Me.gbInterchange.Controls.Add(Me.txtDeSeparator)
         Me.gbInterchange.Controls.Add(Me.Label14)
-        Me.gbInterchange.Controls.Add(Me.txtSubElementSeparater)
+        Me.gbInterchange.Controls.Add(Me.txtSubElementSeparator)
         Me.gbInterchange.Controls.Add(Me.Label13)
         Me.gbInterchange.Controls.Add(Me.txtTestProduction)
         Me.gbInterchange.Controls.Add(Me.Label12)
@@ -313,12 +313,12 @@ Partial Class FEdiSettings
         Me.Label14.TabIndex = 13
         Me.Label14.Text = "Data Element Separator"
         '
-        'txtSubElementSeparater
+        'txtSubElementSeparator
         '
-        Me.txtSubElementSeparater.Location = New System.Drawing.Point(472, 180)
-        Me.txtSubElementSeparater.Name = "txtSubElementSeparater"
-        Me.txtSubElementSeparater.Size = New System.Drawing.Size(26, 20)
-        Me.txtSubElementSeparater.TabIndex = 12
+        Me.txtSubElementSeparator.Location = New System.Drawing.Point(472, 180)
+        Me.txtSubElementSeparator.Name = "txtSubElementSeparator"
+        Me.txtSubElementSeparator.Size = New System.Drawing.Size(26, 20)
+        Me.txtSubElementSeparator.TabIndex = 12
         '
         'Label13
         '
@@ -641,7 +641,7 @@ Partial Class FEdiSettings
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents txtStd As System.Windows.Forms.TextBox
     Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents txtSubElementSeparater As System.Windows.Forms.TextBox
+    Friend WithEvents txtSubElementSeparator As System.Windows.Forms.TextBox
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents txtTestProduction As System.Windows.Forms.TextBox
     Friend WithEvents Label12 As System.Windows.Forms.Label

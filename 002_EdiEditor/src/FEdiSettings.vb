@@ -32,7 +32,7 @@ Public Class FEdiSettings
     Private Sub cboPartners_SelectedIndexChanged(ByVal sender As System.Object, _
              ByVal e As System.EventArgs) _
                     Handles cboPartners.SelectedIndexChanged
-        'read the selected parnter settings
+        'read the selected partner settings
         Dim sNewPartner As String
 
         If (Me.cboPartners.SelectedItem Is Nothing) Then
@@ -82,7 +82,7 @@ Public Class FEdiSettings
             With oEdiParam
                 Me.txtDeSeparator.Text = C2String(.cDe)
                 Me.txtSegmentSeparator.Text = C2String(.cSe)
-                Me.txtSubElementSeparater.Text = C2String(.cCe)
+                Me.txtSubElementSeparator.Text = C2String(.cCe)
                 Me.txtHerAddrQualifier.Text = .sIsaHerAddrQualifier
                 Me.txtHerAddr.Text = .sIsaHerAddr
                 Me.txtAuthoQualifier.Text = .sIsaAuthoQualifier
@@ -100,7 +100,7 @@ Public Class FEdiSettings
                 Me.txtGsHerAppID.Text = .sGsHerAppID
 
                 Me.txtStTransactionID.Text = .sStTransactionId
-            End With 'oeidiParm
+            End With 'oEdiParam
         End If
     End Sub
     Private Sub WritePartnerSettings()
@@ -110,7 +110,7 @@ Public Class FEdiSettings
         With oEdiParam
             .cDe = String2C(Me.txtDeSeparator.Text)
             .cSe = String2C(Me.txtSegmentSeparator.Text)
-            .cCe = String2C(Me.txtSubElementSeparater.Text)
+            .cCe = String2C(Me.txtSubElementSeparator.Text)
             .sIsaHerAddrQualifier = Me.txtHerAddrQualifier.Text
             .sIsaHerAddr = Me.txtHerAddr.Text
             .sIsaAuthoQualifier = Me.txtAuthoQualifier.Text
@@ -128,7 +128,7 @@ Public Class FEdiSettings
             .sGsHerAppID = Me.txtGsHerAppID.Text
 
             .sStTransactionId = Me.txtStTransactionID.Text
-        End With 'oeidiParm
+        End With 'oEdiParam
         ' Saves under the partner last loaded into the boxes.
         Call CPartner.Write(oEdiParam, msPartner, sError)
         If (sError.Length > 0) Then

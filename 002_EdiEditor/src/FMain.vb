@@ -444,7 +444,7 @@ Partial Public Class FMain
     Private Sub UserOpCollapseAll(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles tbbCollapseAll.Click
 
-        UserOpMain(USER_OP.OP_COLLAPLSE_ALL)
+        UserOpMain(USER_OP.OP_COLLAPSE_ALL)
     End Sub
 #End Region   'Collapse All
 
@@ -573,7 +573,7 @@ Partial Public Class FMain
 
 #Region "Window Tile Vertical"
     '**************************************************************************
-    Private Sub WindowsTileVerticle(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+    Private Sub WindowsTileVertical(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles mnuWindowTileVertical.Click
 
         LayoutMdi(MdiLayout.TileVertical)
