@@ -104,10 +104,10 @@ Friend Class CDEqvHL
     ''' </summary>
     Public Shared Sub NewHL(ByVal ndDocHLS As clsNodeD, ByVal ndSchema As clsNodeS)
         Dim n As Integer
-        Dim np As Integer, nn As Integer
+        Dim nParent As Integer, nNext As Integer
         ' False means the dialog was cancelled or an HL number could not be read; nothing is
         ' added.
-        If Not GetHLParentAndNext(ndDocHLS, np, nn) Then
+        If Not GetHLParentAndNext(ndDocHLS, nParent, nNext) Then
             'operation is cancelled
         Else
 
@@ -127,11 +127,11 @@ Friend Class CDEqvHL
                     Dim sKeyHlLevel As String = ndSchema.Key
                     ' DE1 is the new HL number, which is one more than the highest existing
                     ' number, or 1 when there are none.
-                    CDEs.SetDeValue(ndFirstDe, 1, nn)
+                    CDEs.SetDeValue(ndFirstDe, 1, nNext)
                     'update the parent hl number
-                    If np > 0 Then
-                        CDEs.SetDeValue(ndFirstDe, 2, np)
-                        Dim ndHlParent As clsNodeD = GetHlParent(ndDocHLS, np)
+                    If nParent > 0 Then
+                        CDEs.SetDeValue(ndFirstDe, 2, nParent)
+                        Dim ndHlParent As clsNodeD = GetHlParent(ndDocHLS, nParent)
 
                         If ndHlParent IsNot Nothing Then
                             ' The parent's child code (DE4) becomes "1" because it now has a

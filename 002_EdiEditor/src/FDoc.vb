@@ -11,7 +11,7 @@ Public Class FDoc
     Dim mbReadOnly As Boolean
     Dim mbFileDirty As Boolean
     Dim msDocFile As String
-    Dim msSmaFile As String
+    Dim msSchemaFile As String
     Dim moEdi As CEdiParam
     Dim moTreeView As clsTreeView
     ''' <summary>
@@ -81,7 +81,7 @@ Public Class FDoc
                 Else
                     ' The schema is reloaded under the free form name and the same file is parsed
                     ' again into the tree.
-                    msSmaFile = "FreeForm"
+                    msSchemaFile = "FreeForm"
                     moFF = New CFreeForm(moEdi)
                     ndSRoot = BuildSchemaTree()
                     If ndSRoot Is Nothing Then
@@ -280,9 +280,9 @@ Public Class FDoc
         End If
 
         Dim bCanEdit As Boolean
-        Dim bCanInsertA As Boolean
-        Dim bCanInsertB As Boolean
-        Dim bCanInsertC As Boolean
+        Dim bCanInsertChild As Boolean
+        Dim bCanInsertSibling As Boolean
+        Dim bShowHideNull As Boolean
         Dim bCanCC As Boolean
         Dim bCanPaste As Boolean
         Dim bCanDelete As Boolean
@@ -290,9 +290,9 @@ Public Class FDoc
         Dim bCanMoveUp As Boolean
 
         bCanEdit = False
-        bCanInsertA = False
-        bCanInsertB = False
-        bCanInsertC = False
+        bCanInsertChild = False
+        bCanInsertSibling = False
+        bShowHideNull = False
         bCanCC = False
         bCanPaste = False
         bCanDelete = False
@@ -305,16 +305,16 @@ Public Class FDoc
             Try
                 If Not moFF Is Nothing Then
                     bCanEdit = moFF.CanEdit(ndD)
-                    moFF.CanInsert(ndD, bCanInsertA, bCanInsertB)
-                    bCanInsertC = False
+                    moFF.CanInsert(ndD, bCanInsertChild, bCanInsertSibling)
+                    bShowHideNull = False
                     bCanCC = moFF.CanCC(ndD)
                     bCanPaste = moFF.CanPaste(tvD.SelectedNode)
                     bCanDelete = moFF.CanDelete(ndD)
                     moFF.CanMove(ndD, bCanMoveDown, bCanMoveUp)
                 Else
                     bCanEdit = moDcpNode.CanEdit(ndD)
-                    CInsert.CanInsert(ndD, bCanInsertA, bCanInsertB)
-                    bCanInsertC = CNullNode.CanExpandNull(ndD)
+                    CInsert.CanInsert(ndD, bCanInsertChild, bCanInsertSibling)
+                    bShowHideNull = CNullNode.CanExpandNull(ndD)
                     bCanCC = moDcpNode.CanCC(ndD)
                     bCanPaste = moDcpNode.CanPasteHere(ndD)
                     bCanDelete = moDcpNode.CanDelete(ndD)
@@ -326,14 +326,14 @@ Public Class FDoc
 
 
         If bUpdateToolbar Then
-            moParent.SetEditToolbar(bCanEdit, bCanInsertC, _
-                                    bCanInsertA, bCanInsertB, bCanCC, _
+            moParent.SetEditToolbar(bCanEdit, bShowHideNull, _
+                                    bCanInsertChild, bCanInsertSibling, bCanCC, _
                                     bCanPaste, bCanDelete, bCanMoveDown, _
                                     bCanMoveUp)
 
         Else
             ' The menu form of the update takes no null-expand or move flags.
-            moParent.SetEditMenu(bCanEdit, bCanInsertA, bCanInsertB, _
+            moParent.SetEditMenu(bCanEdit, bCanInsertChild, bCanInsertSibling, _
                                  bCanCC, bCanPaste, bCanDelete)
         End If
         tvD.LabelEdit = bCanEdit
@@ -478,17 +478,17 @@ Public Class FDoc
 
     Private Sub UserOpSaveTpEnvelop()
         Dim sNewFile As String
-        Dim nNewControlNo As Long
-        Dim nNewGroupControlNO As Integer
-        Dim nOldControlNo As Long
-        Dim nOldGroupControlNO As Integer
-        Dim nNewFuncGrpNO As Long
-        Dim nOldFuncGrpNO As Integer
+        Dim nIsaControlNo As Long
+        Dim nIsaDelta As Integer
+        Dim nGsControlNo As Long
+        Dim nGsDelta As Integer
+        Dim nStControlNo As Long
+        Dim nStDelta As Integer
         Dim bSaved As Boolean
 
         sNewFile = ""
-        If FSavePartner.GetControlNo(sNewFile, nNewControlNo, nNewGroupControlNO, nOldControlNo, nOldGroupControlNO, nNewFuncGrpNO, nOldFuncGrpNO) Then
-            Call CDTreeUtil.RefreshEdiEnvelop(tvD.Nodes(0), nNewControlNo, nNewGroupControlNO, nOldControlNo, nOldGroupControlNO, nNewFuncGrpNO, nOldFuncGrpNO)
+        If FSavePartner.GetControlNo(sNewFile, nIsaControlNo, nIsaDelta, nGsControlNo, nGsDelta, nStControlNo, nStDelta) Then
+            Call CDTreeUtil.RefreshEdiEnvelop(tvD.Nodes(0), nIsaControlNo, nIsaDelta, nGsControlNo, nGsDelta, nStControlNo, nStDelta)
             ' The renumbered envelope goes to the new file. msDocFile is not changed, so later
             ' saves still go to the original file.
             bSaved = WriteToFile(sNewFile)
@@ -614,13 +614,13 @@ Public Class FDoc
         ByVal oEdiParam As CEdiParam)
 
         msDocFile = sDocFile
-        msSmaFile = sSchemaFile
+        msSchemaFile = sSchemaFile
         moEdi = oEdiParam
         ' The window stays read-only until Load finds a schema and a writable file.
         mbReadOnly = True
         mbFileDirty = False
         ' The schema name "FreeForm" is what switches the window into free form editing.
-        If msSmaFile = "FreeForm" Then
+        If msSchemaFile = "FreeForm" Then
             moFF = New CFreeForm(moEdi)
         Else
             moFF = Nothing
@@ -634,10 +634,10 @@ Public Class FDoc
         sErr = ""
         ' ".TXT" is appended to the schema name to form the template file name. Nothing is
         ' returned when the template cannot be read.
-        If CMain.goSchema.ReadTemplateFile(msSmaFile & ".TXT", sErr) Then
-            ndS = clsTreeS.BuildSchemaTree(tvS, sErr, msSmaFile)
+        If CMain.goSchema.ReadTemplateFile(msSchemaFile & ".TXT", sErr) Then
+            ndS = clsTreeS.BuildSchemaTree(tvS, sErr, msSchemaFile)
         Else
-            CUtil.gfError("Could not read schema:" & msSmaFile)
+            CUtil.gfError("Could not read schema:" & msSchemaFile)
         End If
         Return ndS
     End Function
@@ -656,11 +656,11 @@ Public Class FDoc
         Else
             sFile = msDocFile
         End If
-        If Len(msSmaFile) > 0 Then
+        If Len(msSchemaFile) > 0 Then
             ' Title example: "Document: New   (S1)  *", with three spaces before the schema name
             ' and two before the dirty marker.
             sFile = sFile & Space(3) & "(" & _
-                    msSmaFile & ")"
+                    msSchemaFile & ")"
         End If
 
         If bDirty Then
