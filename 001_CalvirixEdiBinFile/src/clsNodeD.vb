@@ -141,7 +141,7 @@ Public Class clsNodeD
          .ImageKey = Me.ImageKey
          .SelectedImageKey = Me.SelectedImageKey
          .moNodeS = Me.moNodeS
-         .msValue = .msValue
+         .msValue = Me.msValue
       End With
 
       ' Every child must be a clsNodeD, or the loop cast throws.

@@ -209,8 +209,7 @@ Friend Class CDEqvHL
                 End If
                 ndN = CType(ndN.NextNode, clsNodeD)
             Loop
-            Dim dlgR As DialogResult = fSC.ShowDialog()
-            If dlgR = Windows.Forms.DialogResult.OK Then
+            If fSC.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 nParent = a(fSC.nSelected)
             Else
                 bRt = False

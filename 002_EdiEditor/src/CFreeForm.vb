@@ -82,7 +82,7 @@ Friend Class CFreeForm
         Dim ndCopyCut As clsNodeD
 
         If mndCut Is Nothing And mndCopy Is Nothing Then
-            Exit Function
+            Return False
         End If
 
         If mndCut Is Nothing Then
@@ -92,7 +92,7 @@ Friend Class CFreeForm
         End If
 
         If ndCopyCut.Parent Is Nothing Or ndD.Parent Is Nothing Then
-            Exit Function
+            Return False
         End If
 
 
@@ -139,10 +139,8 @@ Friend Class CFreeForm
     '
     Public Function CanDelete(ByVal ndD As clsNodeD) As Boolean
 
-        Dim ndSchema As clsNodeS
         Dim bCanDelete As Boolean
 
-        ndSchema = ndD.DnodeSchema
         bCanDelete = False
         Select Case ndD.DNodeType
             Case SDNode.Segment
@@ -254,7 +252,6 @@ Friend Class CFreeForm
         Dim bCutPaste As Boolean
         Dim ndCP As clsNodeD
         Dim ndCopy, ndParent As clsNodeD
-        Dim ndS As clsNodeS
 
         If Not mndCopy Is Nothing Then
             ndCP = mndCopy
@@ -265,7 +262,6 @@ Friend Class CFreeForm
         End If
 
         ClearCopyCutImage()
-        ndS = ndAnchor.DnodeSchema
         ndCopy = ndCP.CloneTreeD
         ndParent = CType(ndAnchor.Parent, clsNodeD)
         Dim idx As Integer = ndParent.Nodes.IndexOf(ndAnchor) + 1
@@ -325,10 +321,6 @@ Friend Class CFreeForm
     End Sub
 
     Public Sub ClearCopyCutImage()
-        If Not mndCut Is Nothing Then
-        End If
-        If Not mndCopy Is Nothing Then
-        End If
         mndCut = Nothing 'when null cut/copy/ren == disable
         mndCopy = Nothing
     End Sub

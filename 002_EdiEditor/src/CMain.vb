@@ -48,9 +48,7 @@ Public Class CMain
     If IO.File.Exists(sEdiDef) = False Then
       Throw New Exception("Missing EDI definition file:" & sEdiDef)
     End If
-    Dim bSuccess As Boolean
-    bSuccess = goSchema.AddBinFile(sEdiDef)
-    If bSuccess = False Then
+    If Not goSchema.AddBinFile(sEdiDef) Then
       Throw New Exception("Could not read EDI definition file:" & sEdiDef)
     End If
   End Sub

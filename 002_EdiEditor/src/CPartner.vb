@@ -27,9 +27,7 @@ Public Class CPartner
                 ' The constant is upper case, so ".tdp" and ".Tdp" files are listed too.
                 If sExt.ToUpper = MsPartnerExt Then
                     Dim sP As String = System.IO.Path.GetFileName(oFI.Name)
-                    ' Cuts four characters, the length of ".TDP"; this must change if the
-                    ' extension's length changes.
-                    Dim sPName As String = sP.Substring(0, sP.Length - 4)
+                    Dim sPName As String = sP.Substring(0, sP.Length - MsPartnerExt.Length)
                     oList.Add(sPName)
                 End If
             Next
@@ -341,7 +339,6 @@ Public Class CPartner
 
     ' 分隔符設定轉成字串
     Private Shared Function ISA(ByVal oEDI As Calvirix.Edi.BinFile.CEdiParam) As String
-        Dim sISA As String
         Dim sDe As String
         Dim asDE As String() = Nothing
         ISA(oEDI, asDE)
@@ -360,25 +357,19 @@ Public Class CPartner
                 sDe = oEDI.cSe.ToString
             End If
         End If
-        sISA = Join(asDE, oEDI.cDe.ToString) & sDe
-
-        Return sISA
+        Return Join(asDE, oEDI.cDe.ToString) & sDe
     End Function
 
     Private Shared Function GS(ByVal oEDI As Calvirix.Edi.BinFile.CEdiParam) As String
-        Dim sGS As String
         Dim asDE As String() = Nothing
         GS(oEDI, asDE)
-        sGS = Join(asDE, oEDI.cDe.ToString)
-        Return sGS
+        Return Join(asDE, oEDI.cDe.ToString)
     End Function
 
     Private Shared Function ST(ByVal oEDI As Calvirix.Edi.BinFile.CEdiParam) As String
-        Dim sST As String
         Dim asDE As String() = Nothing
         ST(oEDI, asDE)
-        sST = Join(asDE, oEDI.cDe.ToString)
-        Return sST
+        Return Join(asDE, oEDI.cDe.ToString)
     End Function
 
 

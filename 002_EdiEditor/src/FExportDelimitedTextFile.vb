@@ -38,9 +38,9 @@ Public Class FExportDelimitedTextFile
         Dim oParam As New CEdiParam
         ' Cleared first so that only a message set by SaveAs counts as a failure.
         sError = ""
-        oParam.cSe = Chr(0)
+        oParam.cSe = ControlChars.NullChar
         If Me.rbTab.Checked Then
-            oParam.cDe = Chr(9)
+            oParam.cDe = ControlChars.Tab
         Else
             oParam.cDe = Chr(44)
         End If

@@ -854,7 +854,6 @@ Partial Public Class FMain
         mnuEdit.Enabled = True
 
         mnuEditEdit.Enabled = bCanEdit
-        mnuEditEdit.Enabled = bCanEdit
         mnuEditCut.Enabled = bCanCC
         mnuEditCopy.Enabled = bCanCC
         mnuEditPaste.Enabled = bCanPaste
