@@ -21,7 +21,7 @@ Partial Friend Class FFileSchema
         frm.Dispose()
     End Function
 
-    Private Sub frmFileNew_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub FFileSchema_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim sDocs() As String
         Dim sDoc() As String
         Dim I As Short
@@ -64,7 +64,7 @@ Partial Friend Class FFileSchema
 
     End Sub
 
-    Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOk.Click
+    Private Sub cmdOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOk.Click
         If lvc.SelectedItems.Count = 0 Then
             CUtil.gfInfo("You did not select a document type.")
             ' cmdOk is set to close with OK in the designer, so None is needed to keep the
@@ -78,7 +78,7 @@ Partial Friend Class FFileSchema
 
     Private Sub lvc_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lvc.DoubleClick
         ' Double-click goes through the same selection check as OK.
-        cmdOK_Click(cmdOk, New System.EventArgs)
+        cmdOk_Click(cmdOk, New System.EventArgs)
     End Sub
 
     Private Function TemplateEnabled(ByVal sDoc As String) As Boolean
